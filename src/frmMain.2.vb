@@ -26,6 +26,7 @@ Partial Public Class frmMain
     Dim wideband(35) As String                  '00...2B
     Dim hamband(10) As String                   '00...0A
     Dim brcstband(11) As String                 '00...0B
+    Dim vlfband(5) As String                    '00...05
     Dim agcmode(4) As String                    '00...04
     Dim pwrselection(17) As String              '02...13
     Dim attselection(7) As String               '00...07

@@ -350,6 +350,25 @@ Partial Public Class frmMain
         Return Trim(Str(s))
     End Function
 
+    ''' <summary>
+    ''' Shows an answer such as "FRA  = 14.200000  MHz" or "FRA  =   500.000  kHz": characters 8
+    ''' to 16 hold the number and 19 to 21 the unit. Line 0 is the eight digits, lines 1 to 3 are
+    ''' lblFreq(index); label goes to lblRx(index).
+    ''' </summary>
+    Private Sub DisplayFrequency(ByVal answer As String, ByVal index As Integer, ByVal label As String)
+        If index > 0 Then
+            lblFreq(index).Text = Trim(Mid(answer, 8))
+        ElseIf Len(answer) = 0 Then
+            ClearFreq1()
+        ElseIf Mid(answer, 19, 3) = "kHz" Then
+            ' WriteFreq1 takes values above 30 as Hz
+            WriteFreq1(CStr(Val(Mid(answer, 8, 9)) * 1000))
+        Else
+            WriteFreq1(Trim(Mid(answer, 8, 9)))
+        End If
+        lblRx(index).Text = label
+    End Sub
+
 #End Region
 
     Private Sub CreateControlArrays()
@@ -675,6 +694,11 @@ Partial Public Class frmMain
         brcstband(8) = "16m"
         brcstband(9) = "13m"
         brcstband(10) = "11m"
+
+        vlfband(1) = "60kHz"
+        vlfband(2) = "75kHz"
+        vlfband(3) = "77.5kHz"
+        vlfband(4) = "137kHz"
 
     End Sub
 

@@ -408,13 +408,13 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Returns the filter column, 1 to 13, whose text equals str for the given mode, or 0 when
-    ''' nothing matches. Only modes 2 to 9 are searched. Mode 1 and any mode outside that range give
-    ''' 0 without reading the filter array.
+    ''' nothing matches. Only modes 1 to 9 are searched. Any mode outside that range gives 0
+    ''' without reading the filter array.
     ''' </summary>
     Private Function FilterIndex(ByVal mode As Integer, ByVal str As String) As Integer
         Dim i As Integer
         FilterIndex = 0
-        If (mode > 1 And mode <= 9) Then
+        If (mode >= 1 And mode <= 9) Then
             For i = 1 To 13
                 ' The first match wins, so a duplicate text in one row always maps to the lower
                 ' column. The second dimension of filter must reach at least index 13.
@@ -424,6 +424,14 @@ Partial Public Class frmMain
                 End If
             Next i
         End If
+    End Function
+
+    ''' <summary>
+    ''' The filter part of a "$MOD?" answer such as "USB 2700Hz", or "" when it has none.
+    ''' </summary>
+    Private Function GetFilter(ByVal answer As String) As String
+        If InStr(answer, " ") = 0 Then Return ""
+        Return Mid(answer, InStr(answer, " ") + 1)
     End Function
 
     ''' <summary>

@@ -12,26 +12,6 @@ Partial Public Class frmMain
 
     'Declaration of some status variables
 
-    'Definition of Functions in the "SerialComm.dll" dll file
-    <DllImport("SerialComm.dll", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
-    Private Shared Function OpenPort(ByVal port As Integer, ByVal receivetimeout As Integer, ByVal waitperiod As Integer,
-                                     ByVal logging As Boolean) As Boolean
-    End Function
-
-    <DllImport("SerialComm.dll", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
-    Private Shared Function ClearBuffer(ByVal logging As Boolean) As Integer
-    End Function
-
-    <DllImport("SerialComm.dll", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
-    Private Shared Function SendCommandAndReceiveAnswer(ByVal sBuffer As System.Text.StringBuilder, ByVal length As Integer,
-                          ByVal p2 As System.Text.StringBuilder, ByVal waitperiod As Integer,
-                          ByVal logging As Boolean) As Integer
-    End Function
-
-    <DllImport("SerialComm.dll", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
-    Private Shared Function ClosePort(ByVal logging As Boolean) As Integer
-    End Function
-
     ' gets variable TRX data and updates labels
     Private Sub GetVariableTRXData()
 
@@ -70,6 +50,38 @@ Partial Public Class frmMain
         lblTemp.Text = SendCommandAndReceiveAnswer("$TPR?")
 
         query = False
+
+    End Sub
+
+    ' gets constant TRX data and updates labels
+    Private Sub GetConstantTRXData()
+
+        Dim answer As String
+
+        ' The mode answer is "<mode> <filter>", e.g. "USB 2700Hz"
+        answer = SendCommandAndReceiveAnswer("$MOD?")
+        actualmode = Split(answer, " ")(0)
+        lblMode.Text = actualmode
+
+        ' The radio answers only while the port is open
+        If Len(answer) > 0 Then
+            pOn.BackColor = Color.Lime
+            If remotecontrol Then pRemote.BackColor = Color.Red
+        End If
+
+        actualband = SendCommandAndReceiveAnswer("$BND?")
+        lblBand.Text = actualband
+        lblNotch.Text = SendCommandAndReceiveAnswer("$NCH?")
+        lblAtt.Text = SendCommandAndReceiveAnswer("$OAT?")
+        dialstepsize = StepSize(SendCommandAndReceiveAnswer("$RDW?"))
+
+        ' In memory mode tbMemory takes the place of the VFO display
+        If Not memorymode Then
+            DisplayFrequency(SendCommandAndReceiveAnswer("$FRA?"), 0, "Rx")
+            DisplayFrequency(SendCommandAndReceiveAnswer("$FRB?"), 1, "Rx2")
+            DisplayFrequency(SendCommandAndReceiveAnswer("$FRC?"), 2, "Rx3")
+            DisplayFrequency(SendCommandAndReceiveAnswer("$FRD?"), 3, "Rx4")
+        End If
 
     End Sub
 
@@ -276,6 +288,7 @@ Partial Public Class frmMain
         pTX.BackColor = Color.FromArgb(64, 0, 0)
         pLocked.BackColor = Color.FromArgb(0, 64, 0)
         pOn.BackColor = Color.FromArgb(0, 64, 0)
+        pRemote.BackColor = Color.FromArgb(64, 0, 0)
         pBig.BackColor = Color.LightGray
         ' -1 marks that no menu page is shown; the function keys then fall through to their Case
         ' Else.
@@ -672,6 +685,130 @@ Partial Public Class frmMain
     End Sub
 
 #End Region
+
+    ' Draws a menu page: btnMLower(i) names what F(i+1) does there, btnMUpper(i) shows its value,
+    ' read from the radio with "$<code>?", or the value being chosen, marked
+    Private Sub ShowMenu(ByVal menu As Integer)
+
+        Dim names() As String = {"", "", "", "", ""}
+        Dim codes() As String = {"", "", "", "", ""}
+        Dim agc As String = AGCLetter(menu)
+
+        Select Case menu
+            Case MENU_MAIN
+                names = {"BAND", "MODE", "FILTER", "OPTION", "VFO"}
+                codes = {"", "MOD", "", "", ""}
+            Case MENU_NOISE
+                names = {"NB1", "NB2", "", "", "BACK"}
+                codes = {"NB1", "NB2", "", "", ""}
+            Case MENU_BAND
+                names = {"WIDE", "HAM", "BRCST", "", "BACK"}
+                codes = {"BWD", "BHM", "BBC", "", ""}
+            Case MENU_OPTION
+                names = {"AGC", "ATT", "PREAMP", "M-SPEC", "BACK"}
+                codes = {"", "OAT", "OPA", "", ""}
+            Case MENU_OPTION_AGC
+                names = {"AGC AM", "AGC SSB", "AGC CW", "THRESHOLD", "BACK"}
+                codes = {"OAA", "OAS", "OAC", "OAD", ""}
+            Case MENU_OPTION_MSPEC
+                ' the same keys set other options in each mode
+                Select Case ArrayIndex(mode, actualmode)
+                    Case CWR, CW
+                        names = {"BFO", "KEYER", "SPEED", "QSK", "DECODER"}
+                        codes = {"OBF", "OKY", "OSP", "OQK", "ODC"}
+                    Case LSB, USB, SSB
+                        names = {"PBT", "EQ LOW", "EQ MID", "EQ HIGH", "BACK"}
+                        codes = {"OPT", "OEL", "OEM", "OEH", ""}
+                    Case AM, AMSL, AMSU
+                        names = {"DEMOD", "NC", "TONE", "", "BACK"}
+                        codes = {"ODM", "ONC", "OTN", "", ""}
+                    Case FM
+                        names = {"SQUELCH", "DE-EMPH", "AFC", "", "BACK"}
+                        codes = {"OSQ", "ODE", "OAF", "", ""}
+                End Select
+            Case MENU_VFO
+                names = {"VFO A", "VFO B", "VFO C", "VFO D", "BACK"}
+                codes = {"VO1", "VO2", "VO3", "VO4", ""}
+            Case MENU_CONFIG
+                names = {"RX", "TX", "", "SYSTEM", "BACK"}
+            Case MENU_CONFIG_RX1
+                names = {"ANT.", "AUDIO", "AGC", "DATA", "RX2"}
+                codes = {"CAN", "", "", "", ""}
+            Case MENU_CONFIG_RX1_AUDIO
+                names = {"A.OUT", "B.OUT", "VOIP", "LN.OUT", "BACK"}
+                codes = {"VR1", "VR2", "VR3", "VR4", ""}
+            Case MENU_CONFIG_RX1_AGC
+                names = {"FAST", "MEDIUM", "SLOW", "", "BACK"}
+            Case MENU_CONFIG_RX1_AGC_FAST, MENU_CONFIG_RX1_AGC_MEDIUM, MENU_CONFIG_RX1_AGC_SLOW
+                names = {"ATTACK", "HOLD", "DECAY", "", "BACK"}
+                codes = {"C" & agc & "A", "C" & agc & "H", "C" & agc & "D", "", ""}
+            Case MENU_CONFIG_RX1_DATA
+                names = {"", "", "", "", "BACK"}
+            Case MENU_CONFIG_RX2
+                names = {"PS F.", "CAL F.", "TEST TONE", "", "RX1"}
+                codes = {"VPF", "VPC", "VTP", "", ""}
+            Case MENU_CONFIG_TX1
+                names = {"VOX", "P.ENH", "POWER", "AUDIO", "TX2"}
+                codes = {"", "CTL", "CTP", "", ""}
+            Case MENU_CONFIG_TX1_VOX
+                names = {"VOX", "", "", "VOX HOLD", "BACK"}
+                codes = {"OVO", "", "", "OVH", ""}
+            Case MENU_CONFIG_TX1_AUDIO
+                names = {"TX EQ", "FILTER", "TX SOURCE", "MIC GAIN", "BACK"}
+                codes = {"", "", "CTS", "CMG", ""}
+            Case MENU_CONFIG_TX1_AUDIO_TXEQL
+                names = {"EQ LOW", "EQ MID", "EQ HIGH", "", "BACK"}
+                codes = {"CEL", "CEM", "CEH", "", ""}
+            Case MENU_CONFIG_TX1_AUDIO_FILTER
+                names = {"TX LOW", "TX HIGH", "", "", "BACK"}
+                codes = {"CFL", "CTH", "", "", ""}
+            Case MENU_CONFIG_TX2
+                names = {"TX AS", "TUNE PWR", "TX DELAY", "CRSP", "TX1"}
+                codes = {"CTA", "CTT", "CTD", "CPC", ""}
+            Case MENU_CONFIG_SYST1
+                names = {"TEST", "VFO SET", "", "", "SYST2"}
+                codes = {"", "VST", "", "", ""}
+            Case MENU_CONFIG_SYST1_TEST
+                names = {"2TONE", "SCAN", "PAMON", "", "BACK"}
+                codes = {"", "", "CBS", "", ""}
+            Case MENU_CONFIG_SYST1_TEST_2TONE
+                names = {"2TONE", "2TONE F1", "2TONE F2", "", "BACK"}
+                codes = {"CTO", "CT1", "CT2", "", ""}
+            Case MENU_CONFIG_SYST1_TEST_SCAN
+                names = {"SCAN", "SCAN F1", "SCAN F2", "SCAN STEP", "BACK"}
+                codes = {"CSC", "CSB", "CSE", "CSP", ""}
+            Case MENU_CONFIG_SYST2
+                names = {"S-METER", "REF CLK", "", "", "SYST1"}
+                codes = {"CST", "", "", "", ""}
+            Case MENU_CONFIG_SYST2_REFCLK
+                names = {"EXT CLOCK", "CLOCK SOURCE", "REF OUTPUT", "", "BACK"}
+                codes = {"CCE", "CCS", "CCA", "", ""}
+        End Select
+
+        For i = 0 To 4
+            actual(i) = ""
+            If Len(codes(i)) > 0 Then actual(i) = SendCommandAndReceiveAnswer("$" & codes(i) & "?")
+        Next i
+
+        If menu = MENU_MAIN Then
+            actual(2) = GetFilter(actual(1))
+            actual(1) = Split(actual(1), " ")(0)
+            ' the filter steps on the radio at once, so a chosen FILTER shows the radio's filter
+            If selectedmenufunction = 3 Then selectedvalue = actual(2)
+        End If
+
+        For i = 0 To 4
+            btnMLower(i).Text = names(i)
+            If selectedmenufunction = i + 1 Then
+                btnMUpper(i).Text = selectedvalue
+                btnMUpper(i).BackColor = Color.Gold
+            Else
+                btnMUpper(i).Text = actual(i)
+                btnMUpper(i).BackColor = Color.White
+            End If
+        Next i
+
+    End Sub
 
     ' Move selection up
     Private Sub SelectionSaveUp(ByVal menufunction As Integer, ByVal limit As Integer, ByVal values As Array, ByVal cmd As String)

@@ -17,21 +17,6 @@ Partial Public Class frmMain
     '======================================
     ' Working- oder Swap-Variablen
 
-    ''' <summary>
-    ''' A Declare without a charset modifier uses ANSI string marshaling in Visual Basic.
-    ''' </summary>
-    Private Declare Function ClearBuffer Lib "SerialComm.dll" (ByVal logging As Boolean) As Integer
-    ''' <summary>
-    ''' The StringBuilder arguments are passed as buffers the native side can fill, so they need
-    ''' enough capacity before the call.
-    ''' </summary>
-    Private Declare Function SendCommandAndReceiveAnswer Lib "SerialComm.dll" ( _
-       ByVal sBuffer As StringBuilder, _
-       ByVal length As Integer, _
-       ByVal p2 As StringBuilder, _
-       ByVal waitperiod As Integer, _
-       ByVal logging As Boolean) _
-       As Integer
 #End Region
 #Region "Moving"
     ''' <summary>
@@ -65,17 +50,16 @@ Partial Public Class frmMain
                         ' mode.
                         If fil + 1 <= 13 Then
                             If Len(filter(i, fil + 1)) > 0 Then
-                                ' Each mode group has its own step command: indexes 0 to 1, 2 to
-                                ' 4, 5 to 7 and 8. Any other mode index sends nothing, but the
-                                ' menu is still redrawn.
+                                ' Each mode group has its own step command: CW-R and CW, LSB to
+                                ' SSB, AM to AM-SU, and FM.
                                 Select Case i
-                                    Case 0, 1
+                                    Case CWR, CW
                                         SendCommandAndReceiveAnswer("$FLC>")
-                                    Case 2, 3, 4
+                                    Case LSB, USB, SSB
                                         SendCommandAndReceiveAnswer("$FLS>")
-                                    Case 5, 6, 7
+                                    Case AM, AMSL, AMSU
                                         SendCommandAndReceiveAnswer("$FLA>")
-                                    Case 8
+                                    Case FM
                                         SendCommandAndReceiveAnswer("$FLF>")
                                 End Select
                                 ' Redrawn only when a step was attempted, so the shown filter
@@ -373,13 +357,13 @@ Partial Public Class frmMain
                         If fil - 1 > 0 Then
                             If Len(filter(i, fil - 1)) > 0 Then
                                 Select Case i
-                                    Case 0, 1
+                                    Case CWR, CW
                                         SendCommandAndReceiveAnswer("$FLC<")
-                                    Case 2, 3, 4
+                                    Case LSB, USB, SSB
                                         SendCommandAndReceiveAnswer("$FLS<")
-                                    Case 5, 6, 7
+                                    Case AM, AMSL, AMSU
                                         SendCommandAndReceiveAnswer("$FLA<")
-                                    Case 8
+                                    Case FM
                                         SendCommandAndReceiveAnswer("$FLF<")
                                 End Select
                                 ShowMenu(actualmenu)

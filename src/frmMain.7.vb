@@ -608,6 +608,7 @@ Partial Public Class frmMain
 		frmMemoryManager.widevalue = wideband
 		frmMemoryManager.hamvalue = hamband
 		frmMemoryManager.brcstvalue = brcstband
+		frmMemoryManager.vlfvalue = vlfband
 		frmMemoryManager.modevalue = mode
 		frmMemoryManager.filtervalue = filter
 		frmMemoryManager.waitperiod = waitperiod

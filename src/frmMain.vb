@@ -231,4 +231,17 @@ Partial Public Class frmMain
 
 #End Region
 
+	''' <summary>
+	''' The one place that talks to the radio: sends cmd and returns the answer text. The answer
+	''' buffer holds 256 characters, more than the DLL ever writes.
+	''' </summary>
+	Private Function SendCommandAndReceiveAnswer(ByVal cmd As String) As String
+		Dim answer As New StringBuilder(256)
+		mutex.WaitOne()
+		SendCommandAndReceiveAnswer(New StringBuilder(cmd), Len(cmd), answer, waitperiod, _
+			CommLogToolStripMenuItem.Checked And (Not LogCommandsOnlyToolStripMenuItem.Checked Or Not query))
+		mutex.ReleaseMutex()
+		Return answer.ToString()
+	End Function
+
 End Class
