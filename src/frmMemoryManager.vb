@@ -376,7 +376,7 @@ Public Class frmMemoryManager
             band = -1  'ham
             If freq >= 1.84 And freq < 2 Then band = 0
             If freq >= 3.6 And freq < 3.8 Then band = 1
-            If freq >= 7.35 And freq < 7.2 Then band = 2
+            If freq >= 7.035 And freq < 7.2 Then band = 2
             If freq >= 14.112 And freq < 14.35 Then band = 4
             If freq >= 18.111 And freq < 18.168 Then band = 5
             If freq >= 21.151 And freq < 21.45 Then band = 6
