@@ -451,7 +451,6 @@ Public Class frmMemoryManager
             End If
         End If
         Me.Close()
-        Me.Dispose()
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
