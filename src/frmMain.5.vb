@@ -708,7 +708,7 @@ Partial Public Class frmMain
                 names = {"AGC", "ATT", "PREAMP", "M-SPEC", "BACK"}
                 codes = {"", "OAT", "OPA", "", ""}
             Case MENU_OPTION_AGC
-                names = {"AGC AM", "AGC SSB", "AGC CW", "THRESHOLD", "BACK"}
+                names = {"AGC AM", "AGC SSB", "AGC CW", "THRSLD", "BACK"}
                 codes = {"OAA", "OAS", "OAC", "OAD", ""}
             Case MENU_OPTION_MSPEC
                 ' the same keys set other options in each mode
@@ -745,16 +745,16 @@ Partial Public Class frmMain
             Case MENU_CONFIG_RX1_DATA
                 names = {"", "", "", "", "BACK"}
             Case MENU_CONFIG_RX2
-                names = {"PS F.", "CAL F.", "TEST TONE", "", "RX1"}
+                names = {"PS F.", "CAL F.", "TEST", "", "RX1"}
                 codes = {"VPF", "VPC", "VTP", "", ""}
             Case MENU_CONFIG_TX1
                 names = {"VOX", "P.ENH", "POWER", "AUDIO", "TX2"}
                 codes = {"", "CTL", "CTP", "", ""}
             Case MENU_CONFIG_TX1_VOX
-                names = {"VOX", "", "", "VOX HOLD", "BACK"}
+                names = {"VOX", "", "", "HOLD", "BACK"}
                 codes = {"OVO", "", "", "OVH", ""}
             Case MENU_CONFIG_TX1_AUDIO
-                names = {"TX EQ", "FILTER", "TX SOURCE", "MIC GAIN", "BACK"}
+                names = {"TX EQ", "FILTER", "SOURCE", "MIC GAIN", "BACK"}
                 codes = {"", "", "CTS", "CMG", ""}
             Case MENU_CONFIG_TX1_AUDIO_TXEQL
                 names = {"EQ LOW", "EQ MID", "EQ HIGH", "", "BACK"}
@@ -763,7 +763,7 @@ Partial Public Class frmMain
                 names = {"TX LOW", "TX HIGH", "", "", "BACK"}
                 codes = {"CFL", "CTH", "", "", ""}
             Case MENU_CONFIG_TX2
-                names = {"TX AS", "TUNE PWR", "TX DELAY", "CRSP", "TX1"}
+                names = {"TX AS", "TUNE PWR", "TX DEL", "CRSP", "TX1"}
                 codes = {"CTA", "CTT", "CTD", "CPC", ""}
             Case MENU_CONFIG_SYST1
                 names = {"TEST", "VFO SET", "", "", "SYST2"}
@@ -772,16 +772,16 @@ Partial Public Class frmMain
                 names = {"2TONE", "SCAN", "PAMON", "", "BACK"}
                 codes = {"", "", "CBS", "", ""}
             Case MENU_CONFIG_SYST1_TEST_2TONE
-                names = {"2TONE", "2TONE F1", "2TONE F2", "", "BACK"}
+                names = {"2TONE", "TONE F1", "TONE F2", "", "BACK"}
                 codes = {"CTO", "CT1", "CT2", "", ""}
             Case MENU_CONFIG_SYST1_TEST_SCAN
-                names = {"SCAN", "SCAN F1", "SCAN F2", "SCAN STEP", "BACK"}
+                names = {"SCAN", "SCAN F1", "SCAN F2", "STEP", "BACK"}
                 codes = {"CSC", "CSB", "CSE", "CSP", ""}
             Case MENU_CONFIG_SYST2
                 names = {"S-METER", "REF CLK", "", "", "SYST1"}
                 codes = {"CST", "", "", "", ""}
             Case MENU_CONFIG_SYST2_REFCLK
-                names = {"EXT CLOCK", "CLOCK SOURCE", "REF OUTPUT", "", "BACK"}
+                names = {"EXT CLK", "CLK SRC", "REF OUT", "", "BACK"}
                 codes = {"CCE", "CCS", "CCA", "", ""}
         End Select
 

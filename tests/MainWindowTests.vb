@@ -83,7 +83,7 @@ Public Class MainWindowTests
                           ("F5", 1300, "VOX", ""), ("BACK", 1000, "RX", ""), ("F4", 1500, "TEST", ""),
                           ("F1", 1510, "2TONE", ""), ("F1", 1511, "2TONE", "CTO"), ("F5", 1510, "2TONE", ""),
                           ("F2", 1512, "SCAN", "CSC"), ("F5", 1510, "2TONE", ""), ("F5", 1500, "TEST", ""),
-                          ("F5", 1600, "S-METER", "CST"), ("F2", 1610, "EXT CLOCK", "CCE"), ("F5", 1600, "S-METER", "CST"),
+                          ("F5", 1600, "S-METER", "CST"), ("F2", 1610, "EXT CLK", "CCE"), ("F5", 1600, "S-METER", "CST"),
                           ("F5", 1500, "TEST", ""), ("BACK", 1000, "RX", ""), ("F5", 0, "BAND", "")}
                       For Each [step] In walk
                           keys([step].Item1).PerformClick()
