@@ -548,7 +548,7 @@ int CreatePersonalityFile(const char *path)
     return write_file(path, "PSN ", PSNSTART, body, PSNSIZE);
 }
 
-/* "DND" loads memory data; "DNL" a personality file, or else a firmware file */
+/* "DND" loads memory data; "DNL" a personality file, or else a firmware file (not memory data) */
 int LoadFile(const char *path, const char *cmd, int logging)
 {
     unsigned char *data = NULL;
@@ -563,7 +563,9 @@ int LoadFile(const char *path, const char *cmd, int logging)
         if (ok)
             restore_personality(data + HEADERSIZE);
     } else if (ok) {
-        memcpy(fwversion, data + 16, 4);
+        ok = memcmp(data + 8, "MEM ", 4) != 0;
+        if (ok)
+            memcpy(fwversion, data + 16, 4);
     }
     logline(logging, "LoadFile %s %.3s %s", path, cmd, ok ? "OK" : "failed");
     free(data);

@@ -149,7 +149,8 @@ Public Class MainWindowTests
     Public Sub FilterStepsUpAndDownInCwSsbAndAmModes()
         Connected(Sub(main)
                       Dim filter = CType(Field(main, "filter"), String(,))
-                      For Each m In {("$MOD:00", "CW-R", 1, "$FLC<"), ("$MOD:03", "USB", 4, "$FLS<"), ("$MOD:05", "AM", 6, "$FLA<")}
+                      For Each m In {("$MOD:00", "CW-R", 1, "$FLC<"), ("$MOD:01", "CW", 2, "$FLC<"),
+                                       ("$MOD:04", "SSB", 5, "$FLS<"), ("$MOD:07", "AM-SU", 8, "$FLA<")}
                           Ask(main, m.Item1)
                           Dim before = Split(Ask(main, m.Item4), " ")(1)
                           WaitFor(Function() main.lblMode.Text = m.Item2)
