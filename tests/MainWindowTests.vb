@@ -349,19 +349,24 @@ Public Class MainWindowTests
                 Assert.True(IO.File.Exists(log))
 
                 main.LogfileToolStripMenuItem.PerformClick()
-                WaitFor(Function()
-                            Dim pgrep = Process.Start(New ProcessStartInfo("pgrep", "-f notepad.exe") With {.UseShellExecute = False})
-                            pgrep.WaitForExit()
-                            Return pgrep.ExitCode = 0
-                        End Function)
-                Process.Start("pkill", "-f notepad.exe").WaitForExit()
+                Dim notepad As Integer
+                Try
+                    WaitFor(Function()
+                                Dim pgrep = Process.Start(New ProcessStartInfo("pgrep", "-P " & Process.GetCurrentProcess().Id & " -f notepad.exe") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                Integer.TryParse(pgrep.StandardOutput.ReadLine(), notepad)
+                                pgrep.WaitForExit()
+                                Return notepad <> 0
+                            End Function)
 
-                main.DisconnectToolStripMenuItem.PerformClick()
-                WhenMessage(DialogResult.Yes)
-                main.DeleteLogfileToolStripMenuItem.PerformClick()
-                Assert.False(IO.File.Exists(log))
-                main.CommLogToolStripMenuItem.PerformClick()
-                main.Close()
+                    main.DisconnectToolStripMenuItem.PerformClick()
+                    WhenMessage(DialogResult.Yes)
+                    main.DeleteLogfileToolStripMenuItem.PerformClick()
+                    Assert.False(IO.File.Exists(log))
+                    main.CommLogToolStripMenuItem.PerformClick()
+                    main.Close()
+                Finally
+                    If notepad <> 0 Then Process.GetProcessById(notepad).Kill()
+                End Try
             End Sub)
     End Sub
 
@@ -377,6 +382,26 @@ Public Class MainWindowTests
                       main.AboutToolStripMenuItem.PerformClick()
                       Assert.Equal({Ask(main, "$CIH?"), Ask(main, "$CIF?"), Ask(main, "$CIS?"), "133a"}, shown)
                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AboutMailLinkStartsTheMailProgram()
+        Run(Sub()
+                Dim main = OpenMain(False)
+                Dim failure As Exception = Nothing
+                WhenShown("frmAboutBox", Sub(f)
+                                             Dim about = DirectCast(f, frmAboutBox)
+                                             Try
+                                                 Invoke(about.llbMailBI, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(about.llbMailBI.Links(0)))
+                                             Catch e As Exception
+                                                 failure = e
+                                             End Try
+                                             about.btnOk.PerformClick()
+                                         End Sub)
+                main.AboutToolStripMenuItem.PerformClick()
+                main.Close()
+                Assert.Null(failure)
+            End Sub)
     End Sub
 
 End Class
