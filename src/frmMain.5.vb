@@ -90,8 +90,9 @@ Partial Public Class frmMain
     Handles ExitToolStripMenuItem.Click
 
         ' End stops the process at once without raising the form's close events, so the radio is
-        ' released here first.
+        ' released and the settings are saved here first.
         DisconnectFromBRIRINEX()
+        SetParametersToRegistry()
 
         End
 

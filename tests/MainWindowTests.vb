@@ -332,6 +332,22 @@ Public Class MainWindowTests
                 Assert.Equal(choice * 500, Field(again, "guiqueryinterval"))
                 Assert.Equal(70 + choice, again.Left)
                 again.Close()
+                Application.DoEvents()
+
+                ' File > Exit ends the process with End, so the program runs on its own here, from
+                ' a start with no settings stored, and File > Exit is chosen through the keys.
+                Dim regpath = "SOFTWARE\\Galsaria Informatik\\BRIRINEX-Commander"
+                Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(regpath)
+                Dim program = Process.Start(New ProcessStartInfo("mono", "TelneNix.exe") With {.UseShellExecute = False})
+                Try
+                    Process.Start("xdotool", "search --sync --onlyvisible --name ^BRIRINEX-Commander$ mousemove --window %1 30 13 click 1 sleep 1 key Up Return").WaitForExit()
+                    Assert.True(program.WaitForExit(20000), "File > Exit did not end the program")
+                Finally
+                    If Not program.HasExited Then program.Kill()
+                End Try
+                Dim key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(regpath, False)
+                Assert.Equal(1000, key.GetValue("GUIQueryInterval"))
+                key.Close()
             End Sub)
     End Sub
 
