@@ -201,6 +201,7 @@ Partial Public Class frmMain
             If dialstate <> 3 Then
                 If clarifier Then
                     lblDelta.BackColor = Color.White
+                    dialstate = 0
                 Else
                     SetFreq1BackgroundColor(Color.White)
                     dialstate = 0
@@ -256,9 +257,9 @@ Partial Public Class frmMain
         If remotecontrol Then
             If dialstate = 2 Then
                 If clarifier Then
-                    ' The offset moves in 5 Hz steps and only while its magnitude is below 500, so
-                    ' it ends at most at ±500.
-                    If Abs(clarifierdelta) < 500 Then
+                    ' The offset moves in 5 Hz steps and only while the step keeps it within ±500,
+                    ' so from the limit it can still move back toward zero.
+                    If Abs(clarifierdelta + Sign(e.Delta) * 5) <= 500 Then
                         clarifierdelta = CInt(clarifierdelta + Sign(e.Delta) * 5)
                         If clarifierdelta >= 0 Then
                             ' Format adds the minus sign for negative values but no plus, so "+"

@@ -336,6 +336,7 @@ Partial Public Class frmMain
 		Else
 			SendCommandAndReceiveAnswer("$CLR>")
 			SendCommandAndReceiveAnswer("$FCR+0000")
+			clarifierdelta = 0
 			clarifier = True
 		End If
 		ShowClarifierState()

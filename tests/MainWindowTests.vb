@@ -216,9 +216,22 @@ Public Class MainWindowTests
                       Raise(main.pbDial, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
                       Assert.Equal("Rx  +10 Hz", CType(Field(main, "lblDelta"), Label).Text)
                       Assert.Equal("+0010", Ask(main, "$FCR?"))
+                      ' The offset stops at +500 and turns back from there; off the dial the wheel
+                      ' leaves it alone.
+                      For notch = 1 To 100
+                          Raise(main.pbDial, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+                      Next
+                      Assert.Equal("+0500", Ask(main, "$FCR?"))
+                      Raise(main.pbDial, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+                      Assert.Equal("+0495", Ask(main, "$FCR?"))
+                      Raise(main.pbDial, "OnMouseLeave", EventArgs.Empty)
+                      Raise(main.pbDial, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120))
+                      Assert.Equal("+0495", Ask(main, "$FCR?"))
                       main.btnClarif.PerformClick()
                       Assert.Equal("OFF", Ask(main, "$CLR?"))
                       Assert.Equal("", CType(Field(main, "lblDelta"), Label).Text)
+                      main.btnClarif.PerformClick()
+                      Assert.Equal("Rx  +0 Hz", CType(Field(main, "lblDelta"), Label).Text)
                   End Sub)
     End Sub
 
