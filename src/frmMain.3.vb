@@ -162,7 +162,7 @@ Partial Public Class frmMain
             If Not memorymode And Not clarifier Then
                 ' dialstate is 0 when idle, 1 over a digit, 2 over the dial, and 3 in drag mode.
                 ' Each click toggles between 2 and 3. Polling is stopped while dragging and
-                ' restored only if connected.
+                ' restored only if connected; ending drag mode also stops the dial.
                 If dialstate = 2 Then
                     tmrGUIQuery.Enabled = False
                     SetFreq1BackgroundColor(Color.Gold)
@@ -172,6 +172,7 @@ Partial Public Class frmMain
                     SetFreq1BackgroundColor(Color.LightGreen)
                     pbDial.Cursor = Cursors.Default
                     dialstate = 2
+                    tmrDial.Enabled = False
                     tmrGUIQuery.Enabled = connected
                 End If
             End If

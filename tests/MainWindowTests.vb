@@ -191,6 +191,12 @@ Public Class MainWindowTests
                       Raise(main.pbDial, "OnClick", EventArgs.Empty)
                       Raise(main.pbDial, "OnMouseLeave", EventArgs.Empty)
                       Assert.False(main.tmrDial.Enabled)
+                      ' A click away from where dragging began ends it too, and stops the dial.
+                      Raise(main.pbDial, "OnMouseEnter", EventArgs.Empty)
+                      Raise(main.pbDial, "OnClick", EventArgs.Empty)
+                      Raise(main.pbDial, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 50, 40, 0))
+                      Raise(main.pbDial, "OnClick", EventArgs.Empty)
+                      Assert.False(main.tmrDial.Enabled)
 
                       For Each typed In {"7.05", "31"}
                           WhenShown("frmEnterFrequency", Sub(f)
