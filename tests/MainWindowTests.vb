@@ -146,11 +146,12 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub FilterStepsUpAndDownInCwSsbAndAmModes()
+    Public Sub FilterStepsUpAndDownInCwSsbAmAndFmModes()
         Connected(Sub(main)
                       Dim filter = CType(Field(main, "filter"), String(,))
                       For Each m In {("$MOD:00", "CW-R", 1, "$FLC<"), ("$MOD:01", "CW", 2, "$FLC<"),
-                                       ("$MOD:04", "SSB", 5, "$FLS<"), ("$MOD:07", "AM-SU", 8, "$FLA<")}
+                                       ("$MOD:04", "SSB", 5, "$FLS<"), ("$MOD:07", "AM-SU", 8, "$FLA<"),
+                                       ("$MOD:08", "FM", 9, "$FLF<")}
                           Ask(main, m.Item1)
                           Dim before = Split(Ask(main, m.Item4), " ")(1)
                           WaitFor(Function() main.lblMode.Text = m.Item2)
