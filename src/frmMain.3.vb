@@ -500,7 +500,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SetParametersToRegistry()
-        Dim rkey As RegistryKey
+        Dim rkey As RegistryKey = Nothing
         Dim regpath As String = "SOFTWARE\\Galsaria Informatik\\BRIRINEX-Commander"
         Dim value As Integer
 
@@ -533,12 +533,14 @@ Partial Public Class frmMain
 
         Catch e As Exception
             MsgBox("Error writing Parameters to Registry.", MsgBoxStyle.OkOnly, AppTitle)
+        Finally
+            If rkey IsNot Nothing Then rkey.Close()
         End Try
 
     End Sub
 
     Private Sub GetParametersFromRegistry()
-        Dim rkey As RegistryKey
+        Dim rkey As RegistryKey = Nothing
 
         Try
             rkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Galsaria Informatik\\BRIRINEX-Commander", False)
@@ -554,6 +556,8 @@ Partial Public Class frmMain
 
         Catch e As Exception
             MsgBox("Error reading Parameters from Registry.", MsgBoxStyle.OkOnly, AppTitle)
+        Finally
+            If rkey IsNot Nothing Then rkey.Close()
         End Try
 
     End Sub

@@ -740,9 +740,9 @@ Partial Public Class frmMain
 		Dim result As String
 		result = SendCommandAndReceiveAnswer("$FRA?")         ' frequency
 		' Mid is 1-based. Characters 8 to 16 hold the number and characters 19 to 21 the unit, and
-		' a kHz value is multiplied by 1000.
+		' a kHz value is divided by 1000, as the dialog takes MHz.
 		freqdbl = CDbl(Mid(result, 8, 9))
-		If Mid(result, 19, 3) = "kHz" Then freqdbl = freqdbl * 1000
+		If Mid(result, 19, 3) = "kHz" Then freqdbl = freqdbl / 1000
 
 		frmEnterFrequency.tbFreq.Text = CStr(freqdbl)
 		frmEnterFrequency.ShowDialog()

@@ -229,7 +229,7 @@ Public Class frmMemoryManager
         ' Set after tbRxFreq, whose TextChanged handler copies the Rx text into this box, so the
         ' stored Tx value wins.
         tbTxFreq.Text = freq.ToString("0.0000000")
-        lastvalidtxfreq = tbRxFreq.Text
+        lastvalidtxfreq = tbTxFreq.Text
         ' Group comes before band, and mode before filter, because the group and mode handlers
         ' refill the band and filter lists and reset them to index 0.
         cbGroup.SelectedIndex = channeldata(channel * MAX_CHARSPERCHANNEL + 20)

@@ -80,12 +80,15 @@ Module modCommonObjects
         'write entire header including checksums
         Dim stream As New IO.FileStream(path, IO.FileMode.Create)
         Dim writer As New IO.BinaryWriter(stream)
-        writer.Write(bytes)
-        'write data
-        writer.Write(body)
-        'clean up
-        writer.Close()
-        stream.Close()
+        Try
+            writer.Write(bytes)
+            'write data
+            writer.Write(body)
+        Finally
+            'clean up
+            writer.Close()
+            stream.Close()
+        End Try
     End Sub
 
 End Module
