@@ -352,6 +352,7 @@ Public Class MainWindowTests
                 Assert.Equal(choice * 500, Field(again, "guiqueryinterval"))
                 Assert.Equal(70 + choice, again.Left)
                 again.Close()
+                ' Lets the closed windows go, so the one found below is the program's own.
                 Application.DoEvents()
 
                 ' File > Exit ends the process with End, so the program runs on its own here, from
@@ -366,6 +367,7 @@ Public Class MainWindowTests
                     If Not program.HasExited Then program.Kill()
                 End Try
                 Dim key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(regpath, False)
+                Assert.NotNull(key)
                 Assert.Equal(1000, key.GetValue("GUIQueryInterval"))
                 key.Close()
             End Sub)
