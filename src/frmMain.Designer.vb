@@ -166,7 +166,7 @@ Partial Class frmMain
         Me.Label31.AutoSize = True
         Me.Label31.Location = New System.Drawing.Point(3, 44)
         Me.Label31.Name = "Label31"
-        Me.Label31.Size = New System.Drawing.Size(MENU_VFO_SPLIT, 13)
+        Me.Label31.Size = New System.Drawing.Size(32, 13)
         Me.Label31.TabIndex = 3
         Me.Label31.Text = "Band"
         '
@@ -175,7 +175,7 @@ Partial Class frmMain
         Me.Label30.AutoSize = True
         Me.Label30.Location = New System.Drawing.Point(3, 65)
         Me.Label30.Name = "Label30"
-        Me.Label30.Size = New System.Drawing.Size(MAX_WIDEBANDS, 13)
+        Me.Label30.Size = New System.Drawing.Size(34, 13)
         Me.Label30.TabIndex = 3
         Me.Label30.Text = "Mode"
         '
@@ -193,7 +193,7 @@ Partial Class frmMain
         Me.Label28.AutoSize = True
         Me.Label28.Location = New System.Drawing.Point(3, 107)
         Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(MENU_OPTION, 13)
+        Me.Label28.Size = New System.Drawing.Size(20, 13)
         Me.Label28.TabIndex = 3
         Me.Label28.Text = "Att"
         '
@@ -202,7 +202,7 @@ Partial Class frmMain
         Me.Label27.AutoSize = True
         Me.Label27.Location = New System.Drawing.Point(3, 128)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(MAX_SQLCHSELECTIONS, 13)
+        Me.Label27.Size = New System.Drawing.Size(29, 13)
         Me.Label27.TabIndex = 3
         Me.Label27.Text = "AGC"
         '
@@ -211,7 +211,7 @@ Partial Class frmMain
         Me.Label26.AutoSize = True
         Me.Label26.Location = New System.Drawing.Point(3, 149)
         Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(MAX_WIDEBANDS, 13)
+        Me.Label26.Size = New System.Drawing.Size(34, 13)
         Me.Label26.TabIndex = 3
         Me.Label26.Text = "Temp"
         '
@@ -282,7 +282,7 @@ Partial Class frmMain
         Me.lblDot.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDot.Location = New System.Drawing.Point(118, 28)
         Me.lblDot.Name = "lblDot"
-        Me.lblDot.Size = New System.Drawing.Size(19, MAX_SQLCHSELECTIONS)
+        Me.lblDot.Size = New System.Drawing.Size(19, 29)
         Me.lblDot.TabIndex = 3
         Me.lblDot.Text = "."
         Me.lblDot.Visible = False
@@ -293,7 +293,7 @@ Partial Class frmMain
         Me.lblMHz.Font = New System.Drawing.Font("Microsoft Sans Serif", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMHz.Location = New System.Drawing.Point(244, 28)
         Me.lblMHz.Name = "lblMHz"
-        Me.lblMHz.Size = New System.Drawing.Size(61, MAX_SQLCHSELECTIONS)
+        Me.lblMHz.Size = New System.Drawing.Size(61, 29)
         Me.lblMHz.TabIndex = 3
         Me.lblMHz.Text = "MHz"
         Me.lblMHz.Visible = False
@@ -398,14 +398,14 @@ Partial Class frmMain
         '
         Me.btnF1.Location = New System.Drawing.Point(24, 290)
         Me.btnF1.Name = "btnF1"
-        Me.btnF1.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnF1.Size = New System.Drawing.Size(35, 22)
         Me.btnF1.TabIndex = 2
         Me.btnF1.UseVisualStyleBackColor = True
         '
         'Label1
         '
         Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(MENU_VFO_SET, 274)
+        Me.Label1.Location = New System.Drawing.Point(31, 274)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(19, 13)
         Me.Label1.TabIndex = 3
@@ -415,7 +415,7 @@ Partial Class frmMain
         '
         Me.btnF2.Location = New System.Drawing.Point(94, 290)
         Me.btnF2.Name = "btnF2"
-        Me.btnF2.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnF2.Size = New System.Drawing.Size(35, 22)
         Me.btnF2.TabIndex = 2
         Me.btnF2.UseVisualStyleBackColor = True
         '
@@ -432,7 +432,7 @@ Partial Class frmMain
         '
         Me.btnF3.Location = New System.Drawing.Point(168, 290)
         Me.btnF3.Name = "btnF3"
-        Me.btnF3.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnF3.Size = New System.Drawing.Size(35, 22)
         Me.btnF3.TabIndex = 2
         Me.btnF3.UseVisualStyleBackColor = True
         '
@@ -449,7 +449,7 @@ Partial Class frmMain
         '
         Me.btnF4.Location = New System.Drawing.Point(240, 290)
         Me.btnF4.Name = "btnF4"
-        Me.btnF4.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnF4.Size = New System.Drawing.Size(35, 22)
         Me.btnF4.TabIndex = 2
         Me.btnF4.UseVisualStyleBackColor = True
         '
@@ -466,7 +466,7 @@ Partial Class frmMain
         '
         Me.btnF5.Location = New System.Drawing.Point(312, 290)
         Me.btnF5.Name = "btnF5"
-        Me.btnF5.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnF5.Size = New System.Drawing.Size(35, 22)
         Me.btnF5.TabIndex = 2
         Me.btnF5.UseVisualStyleBackColor = True
         '
@@ -502,14 +502,14 @@ Partial Class frmMain
         '
         Me.btnMemory.Location = New System.Drawing.Point(386, 48)
         Me.btnMemory.Name = "btnMemory"
-        Me.btnMemory.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnMemory.Size = New System.Drawing.Size(35, 22)
         Me.btnMemory.TabIndex = 2
         Me.btnMemory.UseVisualStyleBackColor = True
         '
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(376, MENU_VFO_SPLIT)
+        Me.Label7.Location = New System.Drawing.Point(376, 32)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(55, 13)
         Me.Label7.TabIndex = 3
@@ -519,7 +519,7 @@ Partial Class frmMain
         '
         Me.btnConfig.Location = New System.Drawing.Point(386, 93)
         Me.btnConfig.Name = "btnConfig"
-        Me.btnConfig.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnConfig.Size = New System.Drawing.Size(35, 22)
         Me.btnConfig.TabIndex = 2
         Me.btnConfig.UseVisualStyleBackColor = True
         '
@@ -536,7 +536,7 @@ Partial Class frmMain
         '
         Me.btnClarif.Location = New System.Drawing.Point(386, 144)
         Me.btnClarif.Name = "btnClarif"
-        Me.btnClarif.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnClarif.Size = New System.Drawing.Size(35, 22)
         Me.btnClarif.TabIndex = 2
         Me.btnClarif.UseVisualStyleBackColor = True
         '
@@ -554,7 +554,7 @@ Partial Class frmMain
         Me.btnExtras.Enabled = False
         Me.btnExtras.Location = New System.Drawing.Point(386, 194)
         Me.btnExtras.Name = "btnExtras"
-        Me.btnExtras.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnExtras.Size = New System.Drawing.Size(35, 22)
         Me.btnExtras.TabIndex = 2
         Me.btnExtras.UseVisualStyleBackColor = True
         '
@@ -571,7 +571,7 @@ Partial Class frmMain
         '
         Me.btnBack.Location = New System.Drawing.Point(386, 244)
         Me.btnBack.Name = "btnBack"
-        Me.btnBack.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnBack.Size = New System.Drawing.Size(35, 22)
         Me.btnBack.TabIndex = 2
         Me.btnBack.UseVisualStyleBackColor = True
         '
@@ -588,7 +588,7 @@ Partial Class frmMain
         '
         Me.btnNoise.Location = New System.Drawing.Point(463, 48)
         Me.btnNoise.Name = "btnNoise"
-        Me.btnNoise.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnNoise.Size = New System.Drawing.Size(35, 22)
         Me.btnNoise.TabIndex = 2
         Me.btnNoise.UseVisualStyleBackColor = True
         '
@@ -596,7 +596,7 @@ Partial Class frmMain
         '
         Me.btnNotch.Location = New System.Drawing.Point(463, 93)
         Me.btnNotch.Name = "btnNotch"
-        Me.btnNotch.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnNotch.Size = New System.Drawing.Size(35, 22)
         Me.btnNotch.TabIndex = 2
         Me.btnNotch.UseVisualStyleBackColor = True
         '
@@ -604,7 +604,7 @@ Partial Class frmMain
         '
         Me.btnMOX.Location = New System.Drawing.Point(463, 144)
         Me.btnMOX.Name = "btnMOX"
-        Me.btnMOX.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnMOX.Size = New System.Drawing.Size(35, 22)
         Me.btnMOX.TabIndex = 2
         Me.btnMOX.UseVisualStyleBackColor = True
         '
@@ -613,7 +613,7 @@ Partial Class frmMain
         Me.btnFTune.Enabled = False
         Me.btnFTune.Location = New System.Drawing.Point(463, 194)
         Me.btnFTune.Name = "btnFTune"
-        Me.btnFTune.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnFTune.Size = New System.Drawing.Size(35, 22)
         Me.btnFTune.TabIndex = 2
         Me.btnFTune.UseVisualStyleBackColor = True
         '
@@ -622,16 +622,16 @@ Partial Class frmMain
         Me.btnRecord.Enabled = False
         Me.btnRecord.Location = New System.Drawing.Point(463, 244)
         Me.btnRecord.Name = "btnRecord"
-        Me.btnRecord.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnRecord.Size = New System.Drawing.Size(35, 22)
         Me.btnRecord.TabIndex = 2
         Me.btnRecord.UseVisualStyleBackColor = True
         '
         'Label12
         '
         Me.Label12.AutoSize = True
-        Me.Label12.Location = New System.Drawing.Point(460, MENU_VFO_SPLIT)
+        Me.Label12.Location = New System.Drawing.Point(460, 32)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(RXTIMEOUT, 13)
+        Me.Label12.Size = New System.Drawing.Size(40, 13)
         Me.Label12.TabIndex = 3
         Me.Label12.Text = "NOISE"
         '
@@ -649,7 +649,7 @@ Partial Class frmMain
         Me.Label14.AutoSize = True
         Me.Label14.Location = New System.Drawing.Point(465, 128)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(MENU_VFO_SET, 13)
+        Me.Label14.Size = New System.Drawing.Size(31, 13)
         Me.Label14.TabIndex = 3
         Me.Label14.Text = "MOX"
         '
@@ -690,7 +690,7 @@ Partial Class frmMain
         '
         'pbSMeter
         '
-        Me.pbSMeter.Location = New System.Drawing.Point(5, MENU_OPTION_MSPEC)
+        Me.pbSMeter.Location = New System.Drawing.Point(5, 22)
         Me.pbSMeter.Name = "pbSMeter"
         Me.pbSMeter.Size = New System.Drawing.Size(205, 11)
         Me.pbSMeter.TabIndex = 4
@@ -774,7 +774,7 @@ Partial Class frmMain
         '
         Me.btnStepDown.Location = New System.Drawing.Point(607, 128)
         Me.btnStepDown.Name = "btnStepDown"
-        Me.btnStepDown.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnStepDown.Size = New System.Drawing.Size(35, 22)
         Me.btnStepDown.TabIndex = 2
         Me.btnStepDown.UseVisualStyleBackColor = True
         '
@@ -782,7 +782,7 @@ Partial Class frmMain
         '
         Me.btnStepUp.Location = New System.Drawing.Point(731, 128)
         Me.btnStepUp.Name = "btnStepUp"
-        Me.btnStepUp.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnStepUp.Size = New System.Drawing.Size(35, 22)
         Me.btnStepUp.TabIndex = 2
         Me.btnStepUp.UseVisualStyleBackColor = True
         '
@@ -830,7 +830,7 @@ Partial Class frmMain
         Me.Label19.AutoSize = True
         Me.Label19.Location = New System.Drawing.Point(546, 184)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(MAX_TRSLDSELECTIONS, 13)
+        Me.Label19.Size = New System.Drawing.Size(39, 13)
         Me.Label19.TabIndex = 3
         Me.Label19.Text = "locked"
         '
@@ -902,7 +902,7 @@ Partial Class frmMain
         Me.Label22.AutoSize = True
         Me.Label22.Location = New System.Drawing.Point(270, 326)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(MAX_TRSLDSELECTIONS, 13)
+        Me.Label22.Size = New System.Drawing.Size(39, 13)
         Me.Label22.TabIndex = 3
         Me.Label22.Text = "remote"
         '
@@ -978,7 +978,7 @@ Partial Class frmMain
         '
         Me.btnOnOff.Location = New System.Drawing.Point(60, 322)
         Me.btnOnOff.Name = "btnOnOff"
-        Me.btnOnOff.Size = New System.Drawing.Size(35, MENU_OPTION_MSPEC)
+        Me.btnOnOff.Size = New System.Drawing.Size(35, 22)
         Me.btnOnOff.TabIndex = 2
         Me.btnOnOff.UseVisualStyleBackColor = True
         '
@@ -996,19 +996,19 @@ Partial Class frmMain
         '
         Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConnectToolStripMenuItem, Me.DisconnectToolStripMenuItem, Me.ToolStripSeparator1, Me.BackupPersonalityDataToolStripMenuItem, Me.RestorePersonalityDataToolStripMenuItem, Me.FirmwareUpdateToolStripMenuItem, Me.ToolStripSeparator5, Me.DeleteLogfileToolStripMenuItem, Me.ToolStripSeparator2, Me.ExitToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
-        Me.FileToolStripMenuItem.Size = New System.Drawing.Size(37, MENU_OPTION)
+        Me.FileToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
         Me.FileToolStripMenuItem.Text = "File"
         '
         'ConnectToolStripMenuItem
         '
         Me.ConnectToolStripMenuItem.Name = "ConnectToolStripMenuItem"
-        Me.ConnectToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.ConnectToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.ConnectToolStripMenuItem.Text = "Connect"
         '
         'DisconnectToolStripMenuItem
         '
         Me.DisconnectToolStripMenuItem.Name = "DisconnectToolStripMenuItem"
-        Me.DisconnectToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.DisconnectToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.DisconnectToolStripMenuItem.Text = "Disconnect"
         '
         'ToolStripSeparator1
@@ -1019,19 +1019,19 @@ Partial Class frmMain
         'BackupPersonalityDataToolStripMenuItem
         '
         Me.BackupPersonalityDataToolStripMenuItem.Name = "BackupPersonalityDataToolStripMenuItem"
-        Me.BackupPersonalityDataToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.BackupPersonalityDataToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.BackupPersonalityDataToolStripMenuItem.Text = "Backup Personality Data"
         '
         'RestorePersonalityDataToolStripMenuItem
         '
         Me.RestorePersonalityDataToolStripMenuItem.Name = "RestorePersonalityDataToolStripMenuItem"
-        Me.RestorePersonalityDataToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.RestorePersonalityDataToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.RestorePersonalityDataToolStripMenuItem.Text = "Restore Personality Data"
         '
         'FirmwareUpdateToolStripMenuItem
         '
         Me.FirmwareUpdateToolStripMenuItem.Name = "FirmwareUpdateToolStripMenuItem"
-        Me.FirmwareUpdateToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.FirmwareUpdateToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.FirmwareUpdateToolStripMenuItem.Text = "Firmware Update"
         '
         'ToolStripSeparator5
@@ -1042,7 +1042,7 @@ Partial Class frmMain
         'DeleteLogfileToolStripMenuItem
         '
         Me.DeleteLogfileToolStripMenuItem.Name = "DeleteLogfileToolStripMenuItem"
-        Me.DeleteLogfileToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.DeleteLogfileToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.DeleteLogfileToolStripMenuItem.Text = "Delete Logfile"
         '
         'ToolStripSeparator2
@@ -1053,33 +1053,33 @@ Partial Class frmMain
         'ExitToolStripMenuItem
         '
         Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
-        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(201, MENU_OPTION_MSPEC)
+        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.ExitToolStripMenuItem.Text = "Exit"
         '
         'ViewToolStripMenuItem
         '
         Me.ViewToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LogfileToolStripMenuItem})
         Me.ViewToolStripMenuItem.Name = "ViewToolStripMenuItem"
-        Me.ViewToolStripMenuItem.Size = New System.Drawing.Size(44, MENU_OPTION)
+        Me.ViewToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.ViewToolStripMenuItem.Text = "View"
         '
         'LogfileToolStripMenuItem
         '
         Me.LogfileToolStripMenuItem.Name = "LogfileToolStripMenuItem"
-        Me.LogfileToolStripMenuItem.Size = New System.Drawing.Size(152, MENU_OPTION_MSPEC)
+        Me.LogfileToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
         Me.LogfileToolStripMenuItem.Text = "Open Logfile"
         '
         'EditToolStripMenuItem
         '
         Me.EditToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MemoryManagerToolStripMenuItem, Me.ToolStripSeparator6, Me.QueryIntervalToolStripMenuItem, Me.BypassPreselectorToolStripMenuItem, Me.ToolStripSeparator7, Me.CommLogToolStripMenuItem, Me.LogCommandsOnlyToolStripMenuItem, Me.ToolStripSeparator4, Me.TuneToolStripMenuItem})
         Me.EditToolStripMenuItem.Name = "EditToolStripMenuItem"
-        Me.EditToolStripMenuItem.Size = New System.Drawing.Size(MAX_TRSLDSELECTIONS, MENU_OPTION)
+        Me.EditToolStripMenuItem.Size = New System.Drawing.Size(39, 20)
         Me.EditToolStripMenuItem.Text = "Edit"
         '
         'MemoryManagerToolStripMenuItem
         '
         Me.MemoryManagerToolStripMenuItem.Name = "MemoryManagerToolStripMenuItem"
-        Me.MemoryManagerToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.MemoryManagerToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.MemoryManagerToolStripMenuItem.Text = "Memory Manager"
         '
         'ToolStripSeparator6
@@ -1090,13 +1090,13 @@ Partial Class frmMain
         'QueryIntervalToolStripMenuItem
         '
         Me.QueryIntervalToolStripMenuItem.Name = "QueryIntervalToolStripMenuItem"
-        Me.QueryIntervalToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.QueryIntervalToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.QueryIntervalToolStripMenuItem.Text = "GUI Query Interval"
         '
         'BypassPreselectorToolStripMenuItem
         '
         Me.BypassPreselectorToolStripMenuItem.Name = "BypassPreselectorToolStripMenuItem"
-        Me.BypassPreselectorToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.BypassPreselectorToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.BypassPreselectorToolStripMenuItem.Text = "Bypass Preselector"
         '
         'ToolStripSeparator7
@@ -1107,13 +1107,13 @@ Partial Class frmMain
         'CommLogToolStripMenuItem
         '
         Me.CommLogToolStripMenuItem.Name = "CommLogToolStripMenuItem"
-        Me.CommLogToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.CommLogToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.CommLogToolStripMenuItem.Text = "Log Communication"
         '
         'LogCommandsOnlyToolStripMenuItem
         '
         Me.LogCommandsOnlyToolStripMenuItem.Name = "LogCommandsOnlyToolStripMenuItem"
-        Me.LogCommandsOnlyToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.LogCommandsOnlyToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.LogCommandsOnlyToolStripMenuItem.Text = "Log Commands only"
         '
         'ToolStripSeparator4
@@ -1124,20 +1124,20 @@ Partial Class frmMain
         'TuneToolStripMenuItem
         '
         Me.TuneToolStripMenuItem.Name = "TuneToolStripMenuItem"
-        Me.TuneToolStripMenuItem.Size = New System.Drawing.Size(185, MENU_OPTION_MSPEC)
+        Me.TuneToolStripMenuItem.Size = New System.Drawing.Size(185, 22)
         Me.TuneToolStripMenuItem.Text = "Enter Frequency"
         '
         'HelpToolStripMenuItem
         '
         Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
-        Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, MENU_OPTION)
+        Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "Help"
         '
         'AboutToolStripMenuItem
         '
         Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
-        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(107, MENU_OPTION_MSPEC)
+        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(107, 22)
         Me.AboutToolStripMenuItem.Text = "About"
         '
         'btnSelect
@@ -1152,7 +1152,7 @@ Partial Class frmMain
         '
         'tmrGUIQuery
         '
-        Me.tmrGUIQuery.Interval = MENU_CONFIG
+        Me.tmrGUIQuery.Interval = 1000
         '
         'tmrStep
         '
@@ -1175,7 +1175,7 @@ Partial Class frmMain
         Me.pbDialdot.Image = CType(resources.GetObject("pbDialdot.Image"), System.Drawing.Image)
         Me.pbDialdot.Location = New System.Drawing.Point(666, 188)
         Me.pbDialdot.Name = "pbDialdot"
-        Me.pbDialdot.Size = New System.Drawing.Size(RXTIMEOUT, 38)
+        Me.pbDialdot.Size = New System.Drawing.Size(40, 38)
         Me.pbDialdot.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.pbDialdot.TabIndex = 9
         Me.pbDialdot.TabStop = False
