@@ -17,7 +17,7 @@ Partial Public Class frmMain
     Dim btnMLower(5) As Button
 
     ' G-Mode equivalent string arrays to describe settings
-    Dim filter(9, MAX_PBTSELECTIONS - 1) As String
+    Dim filter(9, 14) As String
     ''' <summary>
     ''' In VB the bound in Dim is the last index, not the count, so mode(10) holds 11 strings (0 to
     ''' 10) and hamband(10) covers codes 00 to 0A.
@@ -33,11 +33,11 @@ Partial Public Class frmMain
     Dim pampselection(4) As String              '00...04
     Dim bfoselection(11) As String              '00...0B
     Dim keyerselection(5) As String
-    Dim speedselection(MAX_PBTSELECTIONS - 1) As String
+    Dim speedselection(14) As String
     Dim qskselection(3) As String               '00...03
     Dim onoffselection(3) As String             '00,01,FF
     Dim pbtselection(16) As String              '00...0F
-    Dim eqselection(MAX_PBTSELECTIONS - 1) As String       ' 00...EF MSB = OFF, EF = OFF
+    Dim eqselection(14) As String       ' 00...EF MSB = OFF, EF = OFF
     Dim demodselection(3) As String             '00...03
     Dim toneselection(4) As String              '00...EF
     Dim sqlchselection(30) As String            '00...1E
@@ -89,7 +89,7 @@ Partial Public Class frmMain
     Dim selectedmenufunction As Integer = 0
 
     ' Set query interval
-    Dim guiqueryinterval As Integer = MENU_CONFIG
+    Dim guiqueryinterval As Integer = 1000
 
     Dim dialstate As Integer = 0
     Dim dialangle As Double = Pi

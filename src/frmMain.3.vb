@@ -433,8 +433,8 @@ Partial Public Class frmMain
             lblRx(i) = New Label
             With lblRx(i)
                 .Font = New Font(lblRx(i).Font.FontFamily, 10, lblRx(i).Font.Style)
-                .Location = New Point(CInt(315), CInt(74 + 28.1 * i))
-                .Size = New Size(RXTIMEOUT, MENU_OPTION)
+                .Location = New Point(315, CInt(74 + 28.1 * i))
+                .Size = New Size(40, 20)
                 .BackColor = Color.White
                 .Visible = False
                 .Parent = Me
@@ -459,7 +459,7 @@ Partial Public Class frmMain
         With lblClar
             .Font = New Font(lblClar.Font.FontFamily, 10, lblClar.Font.Style)
             .Location = New Point(315, 183)
-            .Size = New Size(35, MENU_OPTION)
+            .Size = New Size(35, 20)
             .BackColor = Color.White
             .Visible = False
             .Parent = Me
@@ -470,8 +470,8 @@ Partial Public Class frmMain
         For i = 0 To 4
             btnMUpper(i) = New Button
             With btnMUpper(i)
-                .Location = New Point(MAX_PBTSELECTIONS + i * 68, 222)
-                .Size = New Size(67, MENU_OPTION_AGC)
+                .Location = New Point(15 + i * 68, 222)
+                .Size = New Size(67, 21)
                 .FlatStyle = FlatStyle.Flat
                 .FlatAppearance.BorderColor = Color.White
                 .BackColor = Color.White
@@ -484,7 +484,7 @@ Partial Public Class frmMain
 
             btnMLower(i) = New Button
             With btnMLower(i)
-                .Location = New Point(MAX_PBTSELECTIONS + i * 68, 236)
+                .Location = New Point(15 + i * 68, 236)
                 .Size = New Size(67, 28)
                 .FlatStyle = FlatStyle.Flat
                 .FlatAppearance.BorderColor = Color.White
@@ -545,7 +545,7 @@ Partial Public Class frmMain
         Try
             rkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Galsaria Informatik\\BRIRINEX-Commander", False)
             If rkey IsNot Nothing Then
-                guiqueryinterval = CInt(rkey.GetValue("GUIQueryInterval", MENU_CONFIG))
+                guiqueryinterval = CInt(rkey.GetValue("GUIQueryInterval", 1000))
                 ' A missing value compares as not equal to 1, so the item stays unchecked.
                 CommLogToolStripMenuItem.Checked = (rkey.GetValue("LogComm") = 1)
                 LogCommandsOnlyToolStripMenuItem.Checked = (rkey.GetValue("LogCmdOnly") = 1)
@@ -569,7 +569,7 @@ Partial Public Class frmMain
         If msg = "500Hz" Then
             Return 500
         ElseIf msg = "1kHz" Then
-            Return MENU_CONFIG
+            Return 1000
         ElseIf msg = "2kHz" Then
             Return 2000
         ElseIf msg = "5kHz" Then
@@ -618,9 +618,9 @@ Partial Public Class frmMain
         filter(1, 9) = "1000Hz"
         filter(1, 10) = "1200Hz"
 
-        ' 3 * 4 + 1 = 13, so indices 0 to 13 are copied. Row numbers match the mode indices, so CW
+        ' Indices 0 to MAX_FILTERS are copied. Row numbers match the mode indices, so CW
         ' shares the CW-R list.
-        For i = 0 To 3 * 4 + 1
+        For i = 0 To MAX_FILTERS
             filter(2, i) = filter(1, i)
         Next
 
@@ -638,8 +638,8 @@ Partial Public Class frmMain
         filter(3, 12) = "3000Hz"
         filter(3, 13) = "3500Hz"
 
-        ' USB and SSB reuse the LSB list, up to 13 entries.
-        For i = 0 To 3 * 4 + 1
+        ' USB and SSB reuse the LSB list, up to MAX_FILTERS entries.
+        For i = 0 To MAX_FILTERS
             filter(4, i) = filter(3, i)
             filter(5, i) = filter(3, i)
         Next
@@ -656,7 +656,7 @@ Partial Public Class frmMain
         filter(6, 10) = "10000Hz"
 
         ' AM-SL and AM-SU reuse the AM list.
-        For i = 0 To 3 * 4 + 1
+        For i = 0 To MAX_FILTERS
             filter(7, i) = filter(6, i)
             filter(8, i) = filter(6, i)
         Next
@@ -675,8 +675,8 @@ Partial Public Class frmMain
         wideband(2) = "50kHz"
         wideband(3) = "100kHz"
         wideband(4) = "500kHz"
-        ' Entries 5 to 4 + MENU_VFO read "1MHz", "2MHz" and so on.
-        For i = 1 To MENU_VFO
+        ' Entries 5 to 34 read "1MHz", "2MHz" and so on.
+        For i = 1 To 30
             wideband(i + 4) = Trim(Str(i)) + "MHz"
         Next
 
