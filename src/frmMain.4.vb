@@ -414,8 +414,8 @@ Partial Public Class frmMain
     Private Function FilterIndex(ByVal mode As Integer, ByVal str As String) As Integer
         Dim i As Integer
         FilterIndex = 0
-        If (mode >= 1 And mode <= 9) Then
-            For i = 1 To 13
+        If (mode >= 1 And mode <= MAX_MODES) Then
+            For i = 1 To MAX_FILTERS
                 ' The first match wins, so a duplicate text in one row always maps to the lower
                 ' column. The second dimension of filter must reach at least index 13.
                 If filter(mode, i) = str Then
@@ -458,11 +458,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function AGCLetter(ByVal menu As Integer) As String
         Select Case menu
-            Case 1121   'FAST_AGC
+            Case MENU_CONFIG_RX1_AGC_FAST
                 AGCLetter = "F"
-            Case 1122   'MID_AGC
+            Case MENU_CONFIG_RX1_AGC_MEDIUM
                 AGCLetter = "M"
-            Case 1123   'SLOW_AGC
+            Case MENU_CONFIG_RX1_AGC_SLOW
                 AGCLetter = "S"
             Case Else
                 AGCLetter = ""

@@ -260,7 +260,7 @@ Partial Public Class frmMain
             ' so the first tick finds the full state in place.
             connected = True
             ' show actual menu
-            actualmenu = 0
+            actualmenu = MENU_MAIN
             selectedmenufunction = 0
             ShowMenu(actualmenu)
             ' activate GUI query timers
@@ -433,19 +433,20 @@ Partial Public Class frmMain
         If Not remotecontrol Then Exit Sub
 
         Select Case actualmenu
-            Case 0
-                ' In memory mode the page 10 entry is blocked, as is the VFO page from F5.
+            Case MENU_MAIN
+                ' In memory mode the band page is blocked, as is the VFO page from F5.
                 If Not memorymode Then
-                    actualmenu = 10
+                    actualmenu = MENU_BAND
                     selectedmenufunction = 0
                 Else
                     MsgFuncNotAvailableInMemMode()
                 End If
-            Case 10, 22, MENU_OPTION_AGC, 31, MENU_VFO_SPLIT, MENU_CONFIG_RX1, MENU_CONFIG_RX1_AUDIO,
+            Case MENU_BAND, MENU_OPTION_MSPEC, MENU_OPTION_AGC, MENU_VFO_SET, MENU_VFO_SPLIT,
+                MENU_CONFIG_RX1, MENU_CONFIG_RX1_AUDIO,
                 MENU_CONFIG_RX1_AGC_FAST, MENU_CONFIG_RX1_AGC_MEDIUM, MENU_CONFIG_RX1_AGC_SLOW, MENU_CONFIG_RX2,
                 MENU_CONFIG_TX1_VOX, MENU_CONFIG_TX1_AUDIO_TXEQL, MENU_CONFIG_TX1_AUDIO_FILTER,
                 MENU_CONFIG_TX2, MENU_CONFIG_SYST2, MENU_CONFIG_SYST1_TEST_2TONE, MENU_CONFIG_SYST1_TEST_SCAN,
-                MENU_CONFIG_SYST2_REFCLK, 1
+                MENU_CONFIG_SYST2_REFCLK, MENU_NOISE
                 StandardFClick(1)
             Case MENU_OPTION
                 actualmenu = MENU_OPTION_AGC
@@ -489,10 +490,11 @@ Partial Public Class frmMain
         If Not remotecontrol Then Exit Sub
 
         Select Case actualmenu
-            Case 0, 10, 20, 22, MENU_OPTION_AGC, 31, MENU_VFO_SPLIT, MENU_CONFIG_RX1_AUDIO, MENU_CONFIG_RX1_AGC_FAST,
+            Case MENU_MAIN, MENU_BAND, MENU_OPTION, MENU_OPTION_MSPEC, MENU_OPTION_AGC, MENU_VFO_SET, MENU_VFO_SPLIT,
+                MENU_CONFIG_RX1_AUDIO, MENU_CONFIG_RX1_AGC_FAST,
                 MENU_CONFIG_RX1_AGC_MEDIUM, MENU_CONFIG_RX1_AGC_SLOW, MENU_CONFIG_RX2, MENU_CONFIG_TX1, MENU_CONFIG_TX1_AUDIO_TXEQL,
                 MENU_CONFIG_TX1_AUDIO_FILTER,
-                MENU_CONFIG_TX2, MENU_CONFIG_SYST1, MENU_CONFIG_SYST1_TEST_2TONE, MENU_CONFIG_SYST1_TEST_SCAN, MENU_CONFIG_SYST2_REFCLK, 1
+                MENU_CONFIG_TX2, MENU_CONFIG_SYST1, MENU_CONFIG_SYST1_TEST_2TONE, MENU_CONFIG_SYST1_TEST_SCAN, MENU_CONFIG_SYST2_REFCLK, MENU_NOISE
                 StandardFClick(2)
             Case MENU_VFO
                 If StandardFClick(2) Then
@@ -531,7 +533,8 @@ Partial Public Class frmMain
         If Not remotecontrol Then Exit Sub
 
         Select Case actualmenu
-            Case 0, 10, 20, 22, MENU_OPTION_AGC, 31, MENU_VFO_SPLIT, MENU_CONFIG_RX1_AUDIO, MENU_CONFIG_RX1_AGC_FAST,
+            Case MENU_MAIN, MENU_BAND, MENU_OPTION, MENU_OPTION_MSPEC, MENU_OPTION_AGC, MENU_VFO_SET, MENU_VFO_SPLIT,
+                MENU_CONFIG_RX1_AUDIO, MENU_CONFIG_RX1_AGC_FAST,
                 MENU_CONFIG_RX1_AGC_MEDIUM, MENU_CONFIG_RX1_AGC_SLOW, MENU_CONFIG_RX2, MENU_CONFIG_TX1, MENU_CONFIG_TX1_AUDIO,
                 MENU_CONFIG_TX1_AUDIO_TXEQL, MENU_CONFIG_TX2, MENU_CONFIG_SYST1_TEST, MENU_CONFIG_SYST1_TEST_2TONE,
                 MENU_CONFIG_SYST1_TEST_SCAN,
@@ -562,10 +565,10 @@ Partial Public Class frmMain
         If Not remotecontrol Then Exit Sub
 
         Select Case actualmenu
-            Case 0
+            Case MENU_MAIN
                 actualmenu = MENU_OPTION
                 selectedmenufunction = 0
-            Case 10, MENU_OPTION_AGC, 31, MENU_VFO_SPLIT,
+            Case MENU_BAND, MENU_OPTION_AGC, MENU_VFO_SET, MENU_VFO_SPLIT,
                 MENU_CONFIG_RX1_AUDIO, MENU_CONFIG_TX1_VOX, MENU_CONFIG_TX1_AUDIO, MENU_CONFIG_TX2,
                 MENU_CONFIG_SYST1_TEST_SCAN
                 StandardFClick(4)
@@ -580,9 +583,9 @@ Partial Public Class frmMain
                     ' Only modes at index 1 to 5 of mode() have a value for F4 on this page; for
                     ' any other mode the press just clears the selection.
                     Select Case ArrayIndex(mode, actualmode)
-                        Case 1, 2
+                        Case CWR, CW
                             selectedvalue = actual(3)
-                        Case 3, 4, 5
+                        Case LSB, USB, SSB
                             selectedvalue = actual(3)
                         Case Else
                             selectedmenufunction = 0
@@ -621,22 +624,22 @@ Partial Public Class frmMain
         Select Case actualmenu
             ' From the root page and both VFO subpages, F5 opens the VFO page unless memory mode
             ' is on.
-            Case 0, 31, MENU_VFO_SPLIT
+            Case MENU_MAIN, MENU_VFO_SET, MENU_VFO_SPLIT
                 If Not memorymode Then
                     actualmenu = MENU_VFO
                     selectedmenufunction = 0
                 Else
                     MsgFuncNotAvailableInMemMode()
                 End If
-            ' These pages return to the root page 0.
-            Case 10, 20, 30, MENU_CONFIG, 1
-                actualmenu = 0
+            ' These pages return to the root page.
+            Case MENU_BAND, MENU_OPTION, MENU_VFO, MENU_CONFIG, MENU_NOISE
+                actualmenu = MENU_MAIN
                 selectedmenufunction = 0
             Case MENU_OPTION_MSPEC
                 ' In the modes at index 1 and 2, F5 is a value key on this page; in every other
                 ' mode it leads back to the option page.
                 Select Case ArrayIndex(mode, actualmode)
-                    Case 1, 2
+                    Case CWR, CW
                         StandardFClick(5)
                     Case Else
                         actualmenu = MENU_OPTION

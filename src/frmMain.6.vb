@@ -30,13 +30,13 @@ Partial Public Class frmMain
         Dim i, fil As Integer
 
         Select Case actualmenu
-            Case 0
+            Case MENU_MAIN
                 Select Case selectedmenufunction
                     Case 2
                         ' The mode is only chosen locally here: selectedvalue and the button text
                         ' change, and nothing is sent. Up stops at mode(9).
                         i = ArrayIndex(mode, selectedvalue)
-                        If i < 9 Then
+                        If i < MAX_MODES Then
                             selectedvalue = mode(i + 1)
                             btnMUpper(1).Text = selectedvalue
                         End If
@@ -45,10 +45,10 @@ Partial Public Class frmMain
                         ' The current filter is read from the radio with "$MOD?" on every click.
                         ' FilterIndex turns it into a column within the row of the current mode.
                         fil = FilterIndex(i, GetFilter(SendCommandAndReceiveAnswer("$MOD?")))
-                        ' 13 is the highest filter column a step may reach. The check on the next
+                        ' MAX_FILTERS is the highest column a step may reach. The check on the next
                         ' entry being non-empty also stops at the last filter defined for this
                         ' mode.
-                        If fil + 1 <= 13 Then
+                        If fil + 1 <= MAX_FILTERS Then
                             If Len(filter(i, fil + 1)) > 0 Then
                                 ' Each mode group has its own step command: CW-R and CW, LSB to
                                 ' SSB, AM to AM-SU, and FM.
@@ -69,24 +69,24 @@ Partial Public Class frmMain
                         End If
                 End Select
 
-            Case 10
+            Case MENU_BAND
                 Select Case selectedmenufunction
                     Case 1
                         ' Move variants get no radio command, while the Save variants below get a
                         ' step command ending in ">" for up and "<" for down.
                         SelectionMoveUp(1, MAX_WIDEBANDS, wideband)
                     Case 2
-                        SelectionMoveUp(2, 9, hamband)
+                        SelectionMoveUp(2, MAX_HAMBANDS, hamband)
                     Case 3
-                        SelectionMoveUp(3, 10, brcstband)
+                        SelectionMoveUp(3, MAX_BRCSTBANDS, brcstband)
                 End Select
 
             Case MENU_OPTION
                 Select Case selectedmenufunction
                     Case 2
-                        SelectionMoveUp(2, 6, attselection)
+                        SelectionMoveUp(2, MAX_ATTSELECTIONS, attselection)
                     Case 3
-                        SelectionMoveUp(3, 3, pampselection)
+                        SelectionMoveUp(3, MAX_PAMPSELECTIONS, pampselection)
                 End Select
 
             Case MENU_OPTION_MSPEC
@@ -95,49 +95,49 @@ Partial Public Class frmMain
                 ' changes nothing.
                 i = ArrayIndex(mode, actualmode)
                 Select Case i
-                    Case 1, 2       ' CW/CW-R
+                    Case CWR, CW
                         Select Case selectedmenufunction
                             Case 1
-                                SelectionSaveUp(1, 10, bfoselection, "$OBF>")
+                                SelectionSaveUp(1, MAX_BFOSELECTIONS, bfoselection, "$OBF>")
                             Case 2
-                                SelectionSaveUp(2, 4, keyerselection, "$OKY>")
+                                SelectionSaveUp(2, MAX_KEYERSELECTIONS, keyerselection, "$OKY>")
                             Case 3
-                                SelectionSaveUp(3, 13, speedselection, "$OSP>")
+                                SelectionSaveUp(3, MAX_SPEEDSELECTIONS, speedselection, "$OSP>")
                             Case 4
-                                SelectionSaveUp(4, 2, qskselection, "$OQK>")
+                                SelectionSaveUp(4, MAX_QSKSELECTIONS, qskselection, "$OQK>")
                             Case 5
-                                SelectionSaveUp(5, 2, onoffselection, "$ODC>")
+                                SelectionSaveUp(5, MAX_ONOFFSELECTIONS, onoffselection, "$ODC>")
                         End Select
-                    Case 3, 4, 5    ' AM/FM/FM-N, N 
+                    Case LSB, USB, SSB
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveUp(1, MAX_PBTSELECTIONS, pbtselection, "$OPT>")
                             Case 2
                                 ' One eqselection list serves the low, mid and high rows. Only the
                                 ' command differs.
-                                SelectionSaveUp(2, 13, eqselection, "$OEL>")
+                                SelectionSaveUp(2, MAX_EQSELECTIONS, eqselection, "$OEL>")
                             Case 3
-                                SelectionSaveUp(3, 13, eqselection, "$OEM>")
+                                SelectionSaveUp(3, MAX_EQSELECTIONS, eqselection, "$OEM>")
                             Case 4
-                                SelectionSaveUp(4, 13, eqselection, "$OEH>")
+                                SelectionSaveUp(4, MAX_EQSELECTIONS, eqselection, "$OEH>")
                         End Select
-                    Case 6, 7, 8
+                    Case AM, AMSL, AMSU
                         Select Case selectedmenufunction
                             Case 1
-                                SelectionSaveUp(1, 2, demodselection, "$ODM>")
+                                SelectionSaveUp(1, MAX_DEMODSELECTIONS, demodselection, "$ODM>")
                             Case 2
-                                SelectionSaveUp(2, 2, onoffselection, "$ONC>")
+                                SelectionSaveUp(2, MAX_ONOFFSELECTIONS, onoffselection, "$ONC>")
                             Case 3
-                                SelectionSaveUp(3, 3, toneselection, "$OTN>")
+                                SelectionSaveUp(3, MAX_TONESELECTIONS, toneselection, "$OTN>")
                         End Select
-                    Case 9
+                    Case FM
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveUp(1, MAX_SQLCHSELECTIONS, sqlchselection, "$OSQ>")
                             Case 2
-                                SelectionSaveUp(2, 5, deempselection, "$ODE>")
+                                SelectionSaveUp(2, MAX_DEEMPSELECTIONS, deempselection, "$ODE>")
                             Case 3
-                                SelectionSaveUp(3, 2, onoffselection, "$OAF>")
+                                SelectionSaveUp(3, MAX_ONOFFSELECTIONS, onoffselection, "$OAF>")
                         End Select
                 End Select
 
@@ -146,11 +146,11 @@ Partial Public Class frmMain
                     Case 1
                         ' agcselection is shared by the first three AGC rows, each with its own
                         ' command.
-                        SelectionSaveUp(1, 3, agcselection, "$OAA>")
+                        SelectionSaveUp(1, MAX_AGCSELECTIONS, agcselection, "$OAA>")
                     Case 2
-                        SelectionSaveUp(2, 3, agcselection, "$OAS>")
+                        SelectionSaveUp(2, MAX_AGCSELECTIONS, agcselection, "$OAS>")
                     Case 3
-                        SelectionSaveUp(3, 3, agcselection, "$OAC>")
+                        SelectionSaveUp(3, MAX_AGCSELECTIONS, agcselection, "$OAC>")
                     Case 4
                         SelectionSaveUp(4, MAX_TRSLDSELECTIONS, trsldselection, "$OAD>")
                 End Select
@@ -159,53 +159,53 @@ Partial Public Class frmMain
                 Select Case selectedmenufunction
                     Case 1
                         ' All four VFO rows step the same onoffselection list.
-                        SelectionMoveUp(1, 2, onoffselection)
+                        SelectionMoveUp(1, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 2
-                        SelectionMoveUp(2, 2, onoffselection)
+                        SelectionMoveUp(2, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 3
-                        SelectionMoveUp(3, 2, onoffselection)
+                        SelectionMoveUp(3, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 4
-                        SelectionMoveUp(4, 2, onoffselection)
+                        SelectionMoveUp(4, MAX_ONOFFSELECTIONS, onoffselection)
                 End Select
 
             Case MENU_CONFIG_RX1
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, antselection)
+                        SelectionMoveUp(1, MAX_ANTSELECTIONS, antselection)
                 End Select
             Case MENU_CONFIG_RX1_AUDIO
                 Select Case selectedmenufunction
                     Case 1  ' Audio out A
-                        SelectionMoveUp(1, 5, cfgrxoutaselection)
+                        SelectionMoveUp(1, MAX_CFGRXOUTASELECTIONS, cfgrxoutaselection)
 
                     Case 2  ' Audio out B
-                        SelectionMoveUp(2, 5, cfgrxoutbselection)
+                        SelectionMoveUp(2, MAX_CFGRXOUTBSELECTIONS, cfgrxoutbselection)
                     Case 3
-                        SelectionMoveUp(3, 2, onoffselection)
+                        SelectionMoveUp(3, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 4  ' Line out
-                        SelectionMoveUp(4, 4, cfgrxlnoutselection)
+                        SelectionMoveUp(4, MAX_CFGRXLNOUTSELECTIONS, cfgrxlnoutselection)
                 End Select
             ' The three AGC speed submenus share one set of attack, hold and decay lists and
             ' bounds.
             Case MENU_CONFIG_RX1_AGC_FAST, MENU_CONFIG_RX1_AGC_MEDIUM, MENU_CONFIG_RX1_AGC_SLOW
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 7, attackselection)
+                        SelectionMoveUp(1, MAX_ATTACKSELECTIONS, attackselection)
                     Case 2
-                        SelectionMoveUp(2, 6, holdselection)
+                        SelectionMoveUp(2, MAX_HOLDSELECTIONS, holdselection)
                     Case 3
-                        SelectionMoveUp(3, 9, decayselection)
+                        SelectionMoveUp(3, MAX_DECAYSELECTIONS, decayselection)
 
                 End Select
 
             Case MENU_CONFIG_RX2
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 4, psel2selection)
+                        SelectionMoveUp(1, MAX_PSEL2SELECTIONS, psel2selection)
                     Case 2
-                        SelectionMoveUp(2, 6, calselection)
+                        SelectionMoveUp(2, MAX_CALSELECTIONS, calselection)
                     Case 3
-                        SelectionMoveUp(3, 3, testselection)
+                        SelectionMoveUp(3, MAX_TESTSELECTIONS, testselection)
                 End Select
 
                 ' ============================================
@@ -213,108 +213,108 @@ Partial Public Class frmMain
             Case MENU_CONFIG_TX1
                 Select Case selectedmenufunction
                     Case 2
-                        SelectionSaveUp(2, 6, penhselection, "$CTL>")
+                        SelectionSaveUp(2, MAX_PENHSELECTIONS, penhselection, "$CTL>")
                     Case 3
                         ' pwrselection is also stepped in MENU_CONFIG_TX2, with an upper bound of
                         ' 8 instead of 16. The bound limits the step, not the list.
-                        SelectionSaveUp(3, 16, pwrselection, "$CTP>")
+                        SelectionSaveUp(3, MAX_PWRSELECTIONS, pwrselection, "$CTP>")
                 End Select
             Case MENU_CONFIG_TX1_VOX
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, onoffselection)
+                        SelectionMoveUp(1, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 2, 3
                     Case 4
-                        SelectionMoveUp(4, 5, voxholdselection)
+                        SelectionMoveUp(4, MAX_VOXHOLDSELECTIONS, voxholdselection)
                 End Select
             Case MENU_CONFIG_TX1_AUDIO
                 Select Case selectedmenufunction
                     Case 3
-                        SelectionMoveUp(3, 3, sourceselection)
+                        SelectionMoveUp(3, MAX_SOURCESELECTIONS, sourceselection)
                     Case 4  ' Micgain
-                        SelectionMoveUp(4, 9, mgainselection)
+                        SelectionMoveUp(4, MAX_MGAINSELECTIONS, mgainselection)
                 End Select
             Case MENU_CONFIG_TX1_AUDIO_TXEQL
                 Select Case selectedmenufunction
                     Case 1  ' EQ Low
-                        SelectionSaveUp(1, 13, eqselection, "$CEL>")
+                        SelectionSaveUp(1, MAX_EQSELECTIONS, eqselection, "$CEL>")
                     Case 2  ' EQ Mid
-                        SelectionSaveUp(2, 13, eqselection, "$CEM>")
+                        SelectionSaveUp(2, MAX_EQSELECTIONS, eqselection, "$CEM>")
                     Case 3  ' EQ High
-                        SelectionSaveUp(3, 13, eqselection, "$CEH>")
+                        SelectionSaveUp(3, MAX_EQSELECTIONS, eqselection, "$CEH>")
                 End Select
             Case MENU_CONFIG_TX1_AUDIO_FILTER
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, txfillowselection)
+                        SelectionMoveUp(1, MAX_TXFILLOWSELECTIONS, txfillowselection)
                     Case 2
-                        SelectionMoveUp(2, 3, txfilhiselection)
+                        SelectionMoveUp(2, MAX_TXFILHISELECTIONS, txfilhiselection)
                 End Select
 
                 ' MENU_CONFIG_TX2
             Case MENU_CONFIG_TX2
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, antsselection)
+                        SelectionMoveUp(1, MAX_ANTSSELECTIONS, antsselection)
                     Case 2
                         ' Same pwrselection list as the TX1 power row, capped at position 8.
-                        SelectionSaveUp(2, 8, pwrselection, "$CTT>")
+                        SelectionSaveUp(2, MAX_TPWRSELECTIONS, pwrselection, "$CTT>")
                     Case 3
-                        SelectionSaveUp(3, 5, txdelselection, "$CTD>")
+                        SelectionSaveUp(3, MAX_TXDELSELECTIONS, txdelselection, "$CTD>")
                     Case 4
-                        SelectionMoveUp(4, 2, onoffselection)
+                        SelectionMoveUp(4, MAX_ONOFFSELECTIONS, onoffselection)
                 End Select
 
             Case MENU_CONFIG_SYST1
                 Select Case selectedmenufunction
                     Case 2
-                        SelectionMoveUp(2, 8, vfosetselection)
+                        SelectionMoveUp(2, MAX_VFOSETSELECTIONS, vfosetselection)
                 End Select
             Case MENU_CONFIG_SYST2
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, smeterselection)
+                        SelectionMoveUp(1, MAX_SMETERSELECTIONS, smeterselection)
                 End Select
             Case MENU_CONFIG_SYST1_TEST
                 Select Case selectedmenufunction
                     Case 3
-                        SelectionMoveUp(3, 2, pamonselection)
+                        SelectionMoveUp(3, MAX_PAMONSELECTIONS, pamonselection)
                 End Select
             Case MENU_CONFIG_SYST1_TEST_2TONE
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, onoffselection)
+                        SelectionMoveUp(1, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 2
-                        SelectionMoveUp(2, 3, tonef1selection)
+                        SelectionMoveUp(2, MAX_TONEF1SELECTIONS, tonef1selection)
                     Case 3
-                        SelectionMoveUp(3, 4, tonef2selection)
+                        SelectionMoveUp(3, MAX_TONEF2SELECTIONS, tonef2selection)
                 End Select
             Case MENU_CONFIG_SYST1_TEST_SCAN
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, scanselection)
+                        SelectionMoveUp(1, MAX_SCANSELECTIONS, scanselection)
                     Case 2
-                        SelectionMoveUp(2, 3, scanf1selection)
+                        SelectionMoveUp(2, MAX_SCANF1SELECTIONS, scanf1selection)
                     Case 3
-                        SelectionMoveUp(3, 3, scanf2selection)
+                        SelectionMoveUp(3, MAX_SCANF2SELECTIONS, scanf2selection)
                     Case 4
-                        SelectionMoveUp(4, 7, scanstepselection)
+                        SelectionMoveUp(4, MAX_SCANSTEPSELECTIONS, scanstepselection)
                 End Select
             Case MENU_CONFIG_SYST2_REFCLK
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 3, extclkselection)
+                        SelectionMoveUp(1, MAX_EXTCLKSELECTIONS, extclkselection)
                     Case 2
-                        SelectionMoveUp(2, 2, clksourceselection)
+                        SelectionMoveUp(2, MAX_CLKSOURCESELECTIONS, clksourceselection)
                     Case 3
-                        SelectionMoveUp(3, 2, onoffselection)
+                        SelectionMoveUp(3, MAX_ONOFFSELECTIONS, onoffselection)
                 End Select
-            Case 1
+            Case MENU_NOISE
                 Select Case selectedmenufunction
                     Case 1
-                        SelectionMoveUp(1, 2, onoffselection)
+                        SelectionMoveUp(1, MAX_ONOFFSELECTIONS, onoffselection)
                     Case 2
-                        SelectionMoveUp(2, 2, onoffselection)
+                        SelectionMoveUp(2, MAX_ONOFFSELECTIONS, onoffselection)
                 End Select
         End Select
 
@@ -339,7 +339,7 @@ Partial Public Class frmMain
         Dim i, fil As Integer
 
         Select Case actualmenu
-            Case 0
+            Case MENU_MAIN
                 Select Case selectedmenufunction
                     Case 2
                         ' Down stops at mode(1), since the step requires i > 1. As with up, only
@@ -371,7 +371,7 @@ Partial Public Class frmMain
                         End If
                 End Select
 
-            Case 10
+            Case MENU_BAND
                 Select Case selectedmenufunction
                     Case 1
                         SelectionMoveDown(1, wideband)
@@ -392,7 +392,7 @@ Partial Public Class frmMain
             Case MENU_OPTION_MSPEC
                 i = ArrayIndex(mode, actualmode)
                 Select Case i
-                    Case 1, 2       ' CW/CW-R
+                    Case CWR, CW
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveDown(1, bfoselection, "$OBF<")
@@ -405,7 +405,7 @@ Partial Public Class frmMain
                             Case 5
                                 SelectionSaveDown(5, onoffselection, "$ODC<")
                         End Select
-                    Case 3, 4, 5    ' AM/FM/FM-N, N
+                    Case LSB, USB, SSB
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveDown(1, pbtselection, "$OPT<")
@@ -416,7 +416,7 @@ Partial Public Class frmMain
                             Case 4
                                 SelectionSaveDown(4, eqselection, "$OEH<")
                         End Select
-                    Case 6, 7, 8
+                    Case AM, AMSL, AMSU
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveDown(1, demodselection, "$ODM<")
@@ -425,7 +425,7 @@ Partial Public Class frmMain
                             Case 3
                                 SelectionSaveDown(3, toneselection, "$OTN<")
                         End Select
-                    Case 9
+                    Case FM
                         Select Case selectedmenufunction
                             Case 1
                                 SelectionSaveDown(1, sqlchselection, "$OSQ<")
@@ -594,7 +594,7 @@ Partial Public Class frmMain
                     Case 3
                         SelectionMoveDown(3, onoffselection)
                 End Select
-            Case 1
+            Case MENU_NOISE
                 Select Case selectedmenufunction
                     Case 1
                         SelectionMoveDown(1, onoffselection)

@@ -18,7 +18,7 @@ Partial Public Class frmMain
 		If Not remotecontrol Then Exit Sub
 
 		Select Case actualmenu
-			Case 0
+			Case MENU_MAIN
 				Select Case selectedmenufunction
 					Case 2   ' select MODE
 						actualmode = AbsoluteSelect(2, mode, selectedvalue, "MOD")
@@ -27,7 +27,7 @@ Partial Public Class frmMain
 					Case Else
 				End Select
 
-			Case 10   ' select MODE/BAND
+			Case MENU_BAND   ' select MODE/BAND
 				' The band index is one less than the menu function, sent as two digits. For
 				' example, WIDE (1) sends "$BND:00" and BRCST (3) sends "$BND:02". This is sent
 				' before the band value itself.
@@ -186,7 +186,7 @@ Partial Public Class frmMain
 						AbsoluteSelect(3, onoffselection, selectedvalue, "CCA")
 				End Select
 
-			Case 1   ' select NOISE (ANLYZ)
+			Case MENU_NOISE   ' select NOISE (ANLYZ)
 				Select Case selectedmenufunction
 					Case 1    ' select NB1
 						AbsoluteSelect(1, onoffselection, selectedvalue, "NB1")
@@ -243,7 +243,7 @@ Partial Public Class frmMain
 					selectedmenufunction = 0
 				End If
 			Case Else
-				If actualmenu <> 0 Then btnF5.PerformClick() ' treat as BACK
+				If actualmenu <> MENU_MAIN Then btnF5.PerformClick() ' treat as BACK
 		End Select
 
 		ShowMenu(actualmenu)
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 		If Not remotecontrol Then Exit Sub
 
 		selectedmenufunction = 0
-		actualmenu = 1
+		actualmenu = MENU_NOISE
 		ShowMenu(actualmenu)
 
 	End Sub

@@ -48,7 +48,7 @@ Public Class frmMemoryManager
         btnPaste.Enabled = btnCopy.Enabled And clipboardvalid
         btnClear.Enabled = btnCopy.Enabled
         btnUp.Enabled = loaded And lbChannels.SelectedIndex > 0
-        btnDown.Enabled = loaded And lbChannels.SelectedIndex < 99
+        btnDown.Enabled = loaded And lbChannels.SelectedIndex < MAX_CHANNELS - 1
     End Sub
 
     ''' <summary>
@@ -60,7 +60,7 @@ Public Class frmMemoryManager
         Dim ch1, ch2 As Char
         ch1 = CChar(Mid(channel.ToString("D2"), 1, 1))
         ch2 = CChar(Mid(channel.ToString("D2"), 2, 1))
-        For i = 0 To 1023
+        For i = 0 To MAX_CHARSPERCHANNEL - 1
             channeldata(channel * MAX_CHARSPERCHANNEL + i) = 0
         Next
         channeldata(channel * MAX_CHARSPERCHANNEL + 0) = 36
@@ -89,7 +89,7 @@ Public Class frmMemoryManager
         For i = 4 To 27
             destination(destinationchannel * MAX_CHARSPERCHANNEL + i) = source(sourcechannel * MAX_CHARSPERCHANNEL + i)
         Next
-        For i = 30 To 1023
+        For i = 30 To MAX_CHARSPERCHANNEL - 1
             destination(destinationchannel * MAX_CHARSPERCHANNEL + i) = source(sourcechannel * MAX_CHARSPERCHANNEL + i)
         Next
 
@@ -245,7 +245,7 @@ Public Class frmMemoryManager
         Dim i As Integer
         Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         lbChannels.Items.Clear()
-        For i = 0 To 99
+        For i = 0 To MAX_CHANNELS - 1
             ' Each entry is bytes 24-63: the " CH nn " label, the frequency text from SaveChannel,
             ' then the 20-character text.
             Dim desc As String = encoding.GetString(channeldata, i * MAX_CHARSPERCHANNEL + 24, 40)
@@ -263,10 +263,10 @@ Public Class frmMemoryManager
         ' Only a file of exactly 102,432 bytes (a 32-byte header plus 100 x 1024) is read. Any
         ' other size leaves channeldata as it was, yet the list is still refreshed and marked
         ' loaded.
-        If stream.Length = 100 * MAX_CHARSPERCHANNEL + 32 Then ' there is a 32 byte header
+        If stream.Length = MAX_CHANNELS * MAX_CHARSPERCHANNEL + HEADERSIZE Then ' there is a 32 byte header
             ' The header is read only to skip it; its contents are not checked.
-            stream.Read(header, 0, 32)
-            stream.Read(channeldata, 0, 100 * MAX_CHARSPERCHANNEL)
+            stream.Read(header, 0, HEADERSIZE)
+            stream.Read(channeldata, 0, MAX_CHANNELS * MAX_CHARSPERCHANNEL)
         End If
         stream.Close()
         ShowChannelList(0)
@@ -494,7 +494,7 @@ Public Class frmMemoryManager
             frmProgress.Show()
             Application.DoEvents()
 
-            CreateFileWithHeader(filesave.FileName, channeldata, "MEM ", "DATA", "133a", 17891328)
+            CreateFileWithHeader(filesave.FileName, channeldata, "MEM ", "DATA", TARGETFIRMWAREVERSION, 17891328)
             frmProgress.Close()
             listmodified = False
         End If
@@ -515,7 +515,7 @@ Public Class frmMemoryManager
         frmProgress.Show()
         Application.DoEvents()
 
-        CreateFileWithHeader(TRXFILE, channeldata, "MEM ", "DATA", "133a", 17891328)
+        CreateFileWithHeader(TRXFILE, channeldata, "MEM ", "DATA", TARGETFIRMWAREVERSION, 17891328)
         If LoadFile(personality, "DND", logging) Then
             frmProgress.Close()
             MsgBox("Memory data successfully downloaded.", , "Download Memory Data")
@@ -530,7 +530,7 @@ Public Class frmMemoryManager
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
         Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         Dim i As Integer
-        For i = 0 To 1023
+        For i = 0 To MAX_CHARSPERCHANNEL - 1
             clipboard(i) = channeldata(lbChannels.SelectedIndex * MAX_CHARSPERCHANNEL + i)
         Next
         clipboardvalid = True
