@@ -101,7 +101,7 @@ Partial Public Class frmMain
         Next
     End Function
 
-    Private Sub lblFreq1MouseEnterHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tbFreq1MouseEnterHandler(ByVal sender As Object, ByVal e As System.EventArgs)
         If remotecontrol Then
             If Not memorymode Then
                 tbFreq1(Freq1CtrlIndex(sender)).BackColor = Color.LightGray
@@ -115,7 +115,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Public Sub lblFreq1MouseLeaveHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub tbFreq1MouseLeaveHandler(ByVal sender As Object, ByVal e As System.EventArgs)
         If remotecontrol Then
             If Not memorymode Then
                 tbFreq1(Freq1CtrlIndex(sender)).BackColor = Color.White
@@ -126,7 +126,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Public Sub lblFreq1MouseWheelHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Sub tbFreq1MouseWheelHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim mult, p, Frequency As Integer
         mult = 1
         If remotecontrol Then
@@ -139,7 +139,7 @@ Partial Public Class frmMain
                 Next
                 ' Only the wheel direction counts; each event moves exactly one digit step,
                 ' whatever the delta size.
-                mult = CInt(mult * Sign(e.Delta))
+                mult = mult * Sign(e.Delta)
                 Frequency = CInt(Val(GetFreq1) + mult)
                 SetAndDisplayFrequency(Frequency)
             End If
@@ -223,7 +223,7 @@ Partial Public Class frmMain
                     ' speed follows the distance from where the dial was clicked.
                     dialy = mousepos.Y
                 Else
-                    delta = CInt(mousepos.Y - dialy)
+                    delta = mousepos.Y - dialy
                     If Abs(delta) < 3 Then
                         tmrDial.Enabled = False
                         pbDial.Cursor = Cursors.NoMoveVert
@@ -235,7 +235,7 @@ Partial Public Class frmMain
                         End If
                         ' The sign is inverted so that dragging upward (negative delta) raises the
                         ' frequency and dragging downward lowers it.
-                        dialdirection = CInt(-Sign(delta))
+                        dialdirection = -Sign(delta)
                         ' A larger mouse offset makes the timer tick faster. Offsets below 3 stop
                         ' it, so the slowest rate is 500 / 3 = 167 ms. An offset of 10 px gives 50
                         ' ms.
@@ -261,7 +261,7 @@ Partial Public Class frmMain
                     ' The offset moves in 5 Hz steps and only while the step keeps it within ±500,
                     ' so from the limit it can still move back toward zero.
                     If Abs(clarifierdelta + Sign(e.Delta) * 5) <= 500 Then
-                        clarifierdelta = CInt(clarifierdelta + Sign(e.Delta) * 5)
+                        clarifierdelta = clarifierdelta + Sign(e.Delta) * 5
                         If clarifierdelta >= 0 Then
                             ' Format adds the minus sign for negative values but no plus, so "+"
                             ' is written explicitly. For example, 35 gives "$FCR+0035" and -35
@@ -273,7 +273,7 @@ Partial Public Class frmMain
                         ShowClarifierState()
                     End If
                 ElseIf Not memorymode Then
-                    steps = CInt(steps * Sign(e.Delta))
+                    steps = steps * Sign(e.Delta)
                     Frequency = CInt(Val(GetFreq1) + steps)
                     SetAndDisplayFrequency(Frequency)
                     ' 0.0125663704 is about 2π/500, so 500 wheel notches make one turn, matching
@@ -395,9 +395,9 @@ Partial Public Class frmMain
                 .BringToFront()
                 .Parent = Me
 
-                AddHandler .MouseEnter, AddressOf lblFreq1MouseEnterHandler
-                AddHandler .MouseLeave, AddressOf lblFreq1MouseLeaveHandler
-                AddHandler .MouseWheel, AddressOf lblFreq1MouseWheelHandler
+                AddHandler .MouseEnter, AddressOf tbFreq1MouseEnterHandler
+                AddHandler .MouseLeave, AddressOf tbFreq1MouseLeaveHandler
+                AddHandler .MouseWheel, AddressOf tbFreq1MouseWheelHandler
 
             End With
             tbFreq1(i).Parent.Controls.Add(tbFreq1(i))

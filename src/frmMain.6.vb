@@ -624,8 +624,7 @@ Partial Public Class frmMain
         If currentcursorposition >= 0 Then
             ' Two digits: position 4 becomes "04", so cmd "CTP" gives "$CTP:04". Positions above
             ' 99 give three digits.
-            Dim valuestr As String = currentcursorposition.ToString("00")
-            Return SendCommandAndReceiveAnswer("$" & cmd & ":" & valuestr)
+            Return SendCommandAndReceiveAnswer("$" & cmd & ":" & currentcursorposition.ToString("00"))
         End If
         Return ""
     End Function

@@ -31,9 +31,7 @@ Partial Public Class frmMain
 				' The band index is one less than the menu function, sent as two digits. For
 				' example, WIDE (1) sends "$BND:00" and BRCST (3) sends "$BND:02". This is sent
 				' before the band value itself.
-				Dim bandnum As Integer = selectedmenufunction - 1
-				Dim bandsel As String = bandnum.ToString("00")
-				SendCommandAndReceiveAnswer("$BND:" & bandsel)
+				SendCommandAndReceiveAnswer("$BND:" & (selectedmenufunction - 1).ToString("00"))
 				Select Case selectedmenufunction
 					Case 1      ' select WIDE
 						actualband = AbsoluteSelect(1, wideband, selectedvalue, "BWD")
@@ -52,9 +50,7 @@ Partial Public Class frmMain
 				End Select
 
 			Case MENU_VFO   ' select VFO A
-				Dim ans As Integer
-				ans = ArrayIndex(onoffselection, selectedvalue)
-				Select Case ans
+				Select Case ArrayIndex(onoffselection, selectedvalue)
 					Case 1   ' inactive
 						' Str puts a leading space before positive numbers, so Trim is needed to
 						' get "$VO2:00" and not "$VO 2:00". Any ArrayIndex result other than 1 or
@@ -202,7 +198,7 @@ Partial Public Class frmMain
 		ShowMenu(actualmenu)
 		' The argument is True only when the comm log is on and either commands-only logging is
 		' off or query is False.
-		ClearBuffer((CommLogToolStripMenuItem.Checked And ((Not LogCommandsOnlyToolStripMenuItem.Checked) Or Not query)))
+		ClearBuffer(CommLogToolStripMenuItem.Checked And (Not LogCommandsOnlyToolStripMenuItem.Checked Or Not query))
 		GetConstantTRXData()
 
 	End Sub
@@ -264,8 +260,7 @@ Partial Public Class frmMain
 
 		If Not remotecontrol Then Exit Sub
 
-		Dim ans As String
-		ans = SendCommandAndReceiveAnswer("$MOX&")
+		SendCommandAndReceiveAnswer("$MOX&")
 
 	End Sub
 
@@ -666,7 +661,7 @@ Partial Public Class frmMain
 		lblSMeterDots.Visible = True
 		tmrStep.Enabled = False
 		stepactive = False
-		ClearBuffer((CommLogToolStripMenuItem.Checked And ((Not LogCommandsOnlyToolStripMenuItem.Checked) Or Not query)))
+		ClearBuffer(CommLogToolStripMenuItem.Checked And (Not LogCommandsOnlyToolStripMenuItem.Checked Or Not query))
 		GetConstantTRXData()
 
 	End Sub
@@ -752,9 +747,7 @@ Partial Public Class frmMain
 				' Only input strictly between 0 and 30 is accepted, and it is scaled by 1,000,000.
 				' For example, 7.1 becomes 7100000.
 				If freqdbl > 0.0 And freqdbl < 30.0 Then
-					Dim freq As Integer
-					freq = CInt(1000000 * freqdbl)
-					SetAndDisplayFrequency(freq)
+					SetAndDisplayFrequency(CInt(1000000 * freqdbl))
 					' This early exit has to resume polling itself, because it skips the line at
 					' the end.
 					tmrGUIQuery.Enabled = connected

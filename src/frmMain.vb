@@ -193,7 +193,7 @@ Partial Public Class frmMain
 	''' </summary>
 	<DllImport("SerialComm.dll", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
 	Private Shared Function SendCommandAndReceiveAnswer(ByVal sBuffer As StringBuilder, _
-		 ByVal length As Integer, ByVal p2 As StringBuilder, ByVal waitperiod As Integer, _
+		 ByVal length As Integer, ByVal answer As StringBuilder, ByVal waitperiod As Integer, _
 		 ByVal logging As Boolean) As Integer
 	End Function
 

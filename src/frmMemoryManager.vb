@@ -181,11 +181,11 @@ Public Class frmMemoryManager
             channeldata(channel * MAX_CHARSPERCHANNEL + 43 + i) = CByte(AscW(ch))
         Next
         'rx frequency, coded in double word
-        freq = CInt((CDbl(tbRxFreq.Text) * 10000000))
+        freq = CInt(CDbl(tbRxFreq.Text) * 10000000)
         For i = 1 To 4
             channeldata(channel * MAX_CHARSPERCHANNEL + i + 3) = DoubleWordByte(freq, i)
         Next
-        freq = CInt((CDbl(tbTxFreq.Text) * 10000000))
+        freq = CInt(CDbl(tbTxFreq.Text) * 10000000)
         For i = 1 To 4
             channeldata(channel * MAX_CHARSPERCHANNEL + i + 7) = DoubleWordByte(freq, i)
         Next
@@ -248,14 +248,12 @@ Public Class frmMemoryManager
         For i = 0 To MAX_CHANNELS - 1
             ' Each entry is bytes 24-63: the " CH nn " label, the frequency text from SaveChannel,
             ' then the 20-character text.
-            Dim desc As String = encoding.GetString(channeldata, i * MAX_CHARSPERCHANNEL + 24, 40)
-            lbChannels.Items.Add(desc)
+            lbChannels.Items.Add(encoding.GetString(channeldata, i * MAX_CHARSPERCHANNEL + 24, 40))
         Next
         lbChannels.SelectedIndex = channel
     End Sub
 
     Private Sub ReadChannelsFromFile(ByVal path As String)
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         Dim file As New FileInfo(path)
         Dim stream As FileStream
         Dim header(32) As Byte
@@ -275,8 +273,7 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnReadFromTRX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadFromTRX.Click
-        Dim command As StringBuilder = New StringBuilder("$XM0")
-        Dim personality As StringBuilder = New StringBuilder(TRXFILE)
+        Dim memoryfile As StringBuilder = New StringBuilder(TRXFILE)
 
         ' Asks only when a loaded set has unsaved edits; answering No leaves everything unchanged.
         If loaded And (listmodified Or channelmodified) Then
@@ -289,7 +286,7 @@ Public Class frmMemoryManager
         ' Lets the progress form paint before the native call runs on the UI thread.
         Application.DoEvents()
 
-        If CreateMemoryFile(personality) Then
+        If CreateMemoryFile(memoryfile) Then
             ReadChannelsFromFile(TRXFILE)
             frmProgress.Close()
             MsgBox("Memory data successfully read.", , "Read Memory Data")
@@ -455,8 +452,6 @@ Public Class frmMemoryManager
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
         Dim fileopen As New Windows.Forms.OpenFileDialog
-        Dim command As New StringBuilder
-        Dim filename As StringBuilder = New StringBuilder(256)
         If loaded And (listmodified Or channelmodified) Then
             If MsgBox("Data modified. Read from file without saving ?", MsgBoxStyle.YesNo, "Modified Data") = MsgBoxResult.No Then
                 Exit Sub
@@ -503,7 +498,7 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnWriteToTRX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteToTRX.Click
-        Dim personality As StringBuilder = New StringBuilder(TRXFILE)
+        Dim memoryfile As StringBuilder = New StringBuilder(TRXFILE)
         If Not connected Then
             MsgBox("Port must be connected first.", , "Download Memory Data")
             Exit Sub
@@ -516,7 +511,7 @@ Public Class frmMemoryManager
         Application.DoEvents()
 
         CreateFileWithHeader(TRXFILE, channeldata, "MEM ", "DATA", TARGETFIRMWAREVERSION, 17891328)
-        If LoadFile(personality, "DND", logging) Then
+        If LoadFile(memoryfile, "DND", logging) Then
             frmProgress.Close()
             MsgBox("Memory data successfully downloaded.", , "Download Memory Data")
             ' Public flag, set only after a successful download.
@@ -528,7 +523,6 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         Dim i As Integer
         For i = 0 To MAX_CHARSPERCHANNEL - 1
             clipboard(i) = channeldata(lbChannels.SelectedIndex * MAX_CHARSPERCHANNEL + i)
@@ -539,7 +533,6 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPaste.Click
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         CopyChannelData(clipboard, 0, channeldata, lbChannels.SelectedIndex)
         ' Only one paste per copy: clearing the flag disables Paste until the next Copy.
         clipboardvalid = False
@@ -549,7 +542,6 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         If lbChannels.SelectedIndex >= 0 And lbChannels.SelectedIndex < MAX_CHANNELS Then
             ClearChannel(lbChannels.SelectedIndex)
             ShowChannelList(lbChannels.SelectedIndex)
@@ -557,7 +549,6 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         ' Swaps with the channel above, using clipboard as scratch space. After a move the
         ' clipboard buffer holds the neighbour's data rather than what Copy stored. Slot bytes 0-3
         ' and 28-29 are not moved.
@@ -573,7 +564,6 @@ Public Class frmMemoryManager
     End Sub
 
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        Dim encoding As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
         ' Same three-step swap as btnUp_Click, with the channel below.
         CopyChannelData(channeldata, lbChannels.SelectedIndex + 1, clipboard, 0)
         CopyChannelData(channeldata, lbChannels.SelectedIndex, channeldata, lbChannels.SelectedIndex + 1)

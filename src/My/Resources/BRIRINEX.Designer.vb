@@ -44,7 +44,7 @@ Namespace My.Resources
             End Set
         End Property
         
-        Friend Shared ReadOnly Property c() As System.Drawing.Icon
+        Friend Shared ReadOnly Property BRIRINEX() As System.Drawing.Icon
             Get
                 Dim obj As Object = ResourceManager.GetObject("BRIRINEX", resourceCulture)
                 Return CType(obj,System.Drawing.Icon)
