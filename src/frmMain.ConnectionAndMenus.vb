@@ -4,14 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Private variables
-
-    'Menupages
-
-    ' Declare GUI-object arrays
-
-    'Declaration of some status variables
-
     ' gets variable TRX data and updates labels
     Private Sub GetVariableTRXData()
 

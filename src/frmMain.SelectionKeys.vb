@@ -6,18 +6,6 @@ Imports System.Text
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region "Variablendefinition"
-#Region "Konstanten-Definitionen für Menü-Handling"
-
-#End Region
-
-    '======================================
-    ' Werte werden vom Transceiver geholt
-
-    '======================================
-    ' Working- oder Swap-Variablen
-
-#End Region
 #Region "Moving"
     ''' <summary>
     ''' Steps the selected row of the current menu one position up, then clears the buffer and

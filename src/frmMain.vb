@@ -133,15 +133,11 @@ Partial Public Class frmMain
 	Private Const LOGFILENAME As String = "BRIRINEX-Commander_Log.txt"
 	Private Const RXTIMEOUT As Integer = 40
 
-	' frequency info arrays
-
 	''' <summary>
 	''' These are not WithEvents either, so Handles clauses cannot bind to these labels.
 	''' </summary>
 	Private lblClar As System.Windows.Forms.Label
 	Private lblDelta As System.Windows.Forms.Label
-
-	' band change buttons
 
 	Private actualmode As String
 	Private actualband As String
