@@ -41,7 +41,7 @@ Partial Public Class frmMain
         frmMemSelect.cbChannel.Items.Clear()
         ' One query is sent per channel, "$M00?" to "$M99?", and replies are added in order, so
         ' the list index equals the channel number.
-        For ch = 0 To 99
+        For ch = 0 To MAX_CHANNELS - 1
             frmMemSelect.cbChannel.Items.Add(SendCommandAndReceiveAnswer("$M" + Format(ch, "00") + "?"))
         Next
 
@@ -66,12 +66,12 @@ Partial Public Class frmMain
 
     Private Sub SetDialAngle(ByVal diff As Double)
         dialangle = dialangle - diff
-        ' The angle is kept in radians within one turn (6.2831852 is about 2π). Only one wrap is
-        ' applied per call, so a single diff must stay below a full turn.
-        If dialangle > 6.2831852 Then
-            dialangle = dialangle - 6.2831852
+        ' The angle is kept in radians within one turn. Only one wrap is applied per call, so a
+        ' single diff must stay below a full turn.
+        If dialangle > 2 * Pi Then
+            dialangle = dialangle - 2 * Pi
         ElseIf dialangle < 0 Then
-            dialangle = dialangle + 6.2831852
+            dialangle = dialangle + 2 * Pi
         End If
     End Sub
 
