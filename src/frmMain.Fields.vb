@@ -37,7 +37,7 @@ Partial Public Class frmMain
     Dim qskselection(3) As String               '00...03
     Dim onoffselection(3) As String             '00,01,FF
     Dim pbtselection(16) As String              '00...0F
-    Dim eqselection(14) As String       ' 00...EF MSB = OFF, EF = OFF
+    Dim eqselection(14) As String               ' 00...EF MSB = OFF, EF = OFF
     Dim demodselection(3) As String             '00...03
     Dim toneselection(4) As String              '00...EF
     Dim sqlchselection(30) As String            '00...1E
